@@ -1,0 +1,52 @@
+Partial Class frm_softphone
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents pnl_em_chamada As System.Windows.Forms.Panel
+    Friend WithEvents btn_em_chamada_desligar As System.Windows.Forms.PictureBox
+    Friend WithEvents lbTime2 As Label
+    Friend WithEvents lbTime1 As Label
+    Friend WithEvents lbNome2 As Label
+    Friend WithEvents lbNome1 As Label
+    Friend WithEvents lbl_em_chamada_display As Label
+    Friend WithEvents lbl_em_chamada_tempo As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents lbl_audio_mode As Label
+    Friend WithEvents btn_auto_falante As PictureBox
+    Friend WithEvents btn_NewCall As PictureBox
+    Friend WithEvents btn_Keyboard As PictureBox
+    Friend WithEvents btn_Mute As PictureBox
+    Friend WithEvents btn_Transfer As PictureBox
+    Friend WithEvents btn_pause As PictureBox
+    Friend WithEvents lbl_addCall As Label
+    Friend WithEvents lbl_transfer As Label
+    Friend WithEvents lbl_keypad As Label
+    Friend WithEvents lbl_wait_or_switch As Label
+    Friend WithEvents lbl_Mudo As Label
+    Friend WithEvents img_lib_background_tela_chamada_idle As PictureBox
+    Friend WithEvents img_mudo_ativo As PictureBox
+    Friend WithEvents img_hold_ativo As PictureBox
+    Friend WithEvents img_split_conf As PictureBox
+    Friend WithEvents img_lib_call_conference As PictureBox
+    Friend WithEvents pnl_transferir_contatos As Panel
+    Friend WithEvents img_lib_background_tela_chamada_over As PictureBox
+    Friend WithEvents imgAdd As PictureBox
+    Friend WithEvents img_mudo As PictureBox
+    Friend WithEvents img_swapcall As PictureBox
+    Friend WithEvents img_espera As PictureBox
+    Friend WithEvents pnl_dtmf As Panel
+    Friend WithEvents bt_3 As Button
+    Friend WithEvents bt_2 As Button
+    Friend WithEvents bt_1 As Button
+    Friend WithEvents bt_11 As Button
+    Friend WithEvents bt_0 As Button
+    Friend WithEvents bt_10 As Button
+    Friend WithEvents bt_9 As Button
+    Friend WithEvents bt_8 As Button
+    Friend WithEvents bt_7 As Button
+    Friend WithEvents bt_6 As Button
+    Friend WithEvents bt_5 As Button
+    Friend WithEvents bt_4 As Button
+    Friend WithEvents btn_desligar_dtmf As PictureBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents lbl_dtmf As Label
+End Class

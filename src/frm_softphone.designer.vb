@@ -1,0 +1,53 @@
+Partial Class frm_softphone
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lbl_display As System.Windows.Forms.Label
+    Friend WithEvents ComboBoxLines As System.Windows.Forms.ComboBox
+    Friend WithEvents tmr_session As System.Windows.Forms.Timer
+    Friend WithEvents img_minimizar As System.Windows.Forms.PictureBox
+    Friend WithEvents tmr_play_ring As System.Windows.Forms.Timer
+    Friend WithEvents txt_keep_focus As System.Windows.Forms.TextBox
+    Friend WithEvents btn_key_sharp As System.Windows.Forms.Button
+    Friend WithEvents btn_key_0 As System.Windows.Forms.Button
+    Friend WithEvents btn_key_ast As System.Windows.Forms.Button
+    Friend WithEvents btn_key_9 As System.Windows.Forms.Button
+    Friend WithEvents btn_key_8 As System.Windows.Forms.Button
+    Friend WithEvents btn_key_7 As System.Windows.Forms.Button
+    Friend WithEvents btn_key_6 As System.Windows.Forms.Button
+    Friend WithEvents btn_key_5 As System.Windows.Forms.Button
+    Friend WithEvents btn_key_4 As System.Windows.Forms.Button
+    Friend WithEvents btn_key_3 As System.Windows.Forms.Button
+    Friend WithEvents btn_key_2 As System.Windows.Forms.Button
+    Friend WithEvents btn_key_1 As System.Windows.Forms.Button
+    Friend WithEvents tray As System.Windows.Forms.NotifyIcon
+    Friend WithEvents img_sair As System.Windows.Forms.PictureBox
+    Friend WithEvents pnl_keyboard As System.Windows.Forms.Panel
+    Friend WithEvents main_historico As System.Windows.Forms.Panel
+    Friend WithEvents tmr_form_rezise As System.Windows.Forms.Timer
+    Friend WithEvents txt_log As System.Windows.Forms.TextBox
+    Friend WithEvents img_main_pannel As System.Windows.Forms.Panel
+    Friend WithEvents img_header As System.Windows.Forms.PictureBox
+    Friend WithEvents img_lib_chamada_recebida As System.Windows.Forms.PictureBox
+    Friend WithEvents img_lib_chamada_efetuada As System.Windows.Forms.PictureBox
+    Friend WithEvents img_lib_chamada_perdida As System.Windows.Forms.PictureBox
+    Friend WithEvents tmr_hardware_monitor As System.Windows.Forms.Timer
+    Friend WithEvents tmr_play_ringback As System.Windows.Forms.Timer
+    Friend WithEvents img_backspace As System.Windows.Forms.PictureBox
+    Friend WithEvents tmr_register_track As System.Windows.Forms.Timer
+    Friend WithEvents tmr_update_contatos As System.Windows.Forms.Timer
+    Friend WithEvents lbl_ramal As System.Windows.Forms.Label
+    Friend WithEvents img_novo_chamar As System.Windows.Forms.PictureBox
+    Friend WithEvents pnl_menu_baixo As System.Windows.Forms.PictureBox
+    Friend WithEvents pnl_novo_atender As System.Windows.Forms.Panel
+    Friend WithEvents btn_atender As System.Windows.Forms.PictureBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btn_desligar As System.Windows.Forms.PictureBox
+    Friend WithEvents lbl_atender_nome As System.Windows.Forms.Label
+    Friend WithEvents lbl_atender_mensagem As System.Windows.Forms.Label
+    Friend WithEvents lbl_callOff As System.Windows.Forms.Label
+    Friend WithEvents pnl_chamando As System.Windows.Forms.Panel
+    Friend WithEvents btn_chamando_desligar As System.Windows.Forms.PictureBox
+    Friend WithEvents lbl_chamando_numero As System.Windows.Forms.Label
+    Friend WithEvents lbl_chamando_titulo As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+End Class
