@@ -32,6 +32,6 @@ Module mdl_estatisticas_chamada
                 jitterIn = txDelay
             End If
         End If
-        frm_softphone._CallSessions.Item(linha).wn_set_sesstion_stats(jitterIn, rtt, packets, packetsLost, pacotesPerdidos)
+        frm_softphone._CallSessions(linha).wn_set_sesstion_stats(jitterIn, rtt, packets, packetsLost, pacotesPerdidos)
     End Sub
 End Module
