@@ -219,6 +219,7 @@ Partial Public Class frm_softphone
 
         Me.Invoke(New MethodInvoker(
             Sub()
+                softphone_nova_chamda(caller, callerDisplayName, freeSession)
             End Sub))
 
 

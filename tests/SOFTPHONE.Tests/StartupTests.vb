@@ -16,11 +16,13 @@ Public Class StartupTests
         Dim f = StartMainWindow()
         Assert.True(f.Visible)
         Assert.Equal(f.APP_NAME, f.Text)
+        CloseMainWindow()
     End Sub
 
     ' Every form and control whose designer reads the resource file is built and shown.
     <Fact>
     Public Sub EachResourceBackedFormOpens()
+        StartMainWindow()
         For Each name In {"call_history", "contact_card", "frm_audio_mode", "frm_autentica_usuario", "frm_basic_settings",
                           "frm_change_audio_devices", "frm_check_update", "frm_confirmacao", "frm_contatos", "frm_email_setting",
                           "frm_estatisticas", "frm_load_screen", "frm_mediaplayer", "frm_messages", "frm_minimal_settings",
@@ -34,5 +36,6 @@ Public Class StartupTests
             End If
             c.Dispose()
         Next
+        CloseMainWindow()
     End Sub
 End Class

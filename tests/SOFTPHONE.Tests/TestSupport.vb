@@ -49,6 +49,9 @@ Public Module TestSupport
     ' A fresh main window: the program's own default instance, shown as the program shows it.
     Public Function StartMainWindow() As frm_softphone
         CloseMainWindow()
+        ' Under Mono the test domain's BaseDirectory has no final "/": the window opens "<BaseDirectory>Ring.wav".
+        Dim dir = AppDomain.CurrentDomain.BaseDirectory
+        If Not File.Exists(dir & "Ring.wav") Then File.Copy(Path.Combine(dir, "Ring.wav"), dir & "Ring.wav")
         Dim f = SOFTPHONE.My.MyProject.Forms.frm_softphone
         f.Show()
         WaitFor(Function() False, 0.3)
