@@ -57,7 +57,7 @@ Public Class frm_mediaplayer
             If extensao.ToLower = ".wav" Then
                 ' Items hold only the name relative to the folder. Playback rebuilds the full path
                 ' by joining the folder setting and the item with a backslash.
-                lst_audios.Items.Add(arquivo_audio.Replace(My.Settings.mediaplayer_path & "\", ""))
+                lst_audios.Items.Add(System.IO.Path.GetFileName(arquivo_audio))
             End If
         Next
     End Sub
