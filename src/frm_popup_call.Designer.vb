@@ -31,6 +31,7 @@ Partial Class frm_popup_call
         Me.lbl_sub = New System.Windows.Forms.Label()
         Me.lbl_selected_line = New System.Windows.Forms.Label()
         Me.lbl_session_id = New System.Windows.Forms.Label()
+        Me.lbl_display = New System.Windows.Forms.Label()
         Me.img_background = New System.Windows.Forms.PictureBox()
         Me.Panel2.SuspendLayout()
         CType(Me.img_sair, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -125,6 +126,16 @@ Partial Class frm_popup_call
         Me.lbl_session_id.TabIndex = 96
         Me.lbl_session_id.Text = "session_id"
         '
+        'lbl_display
+        '
+        Me.lbl_display.AutoSize = True
+        Me.lbl_display.ForeColor = System.Drawing.Color.DarkGray
+        Me.lbl_display.Location = New System.Drawing.Point(389, 53)
+        Me.lbl_display.Name = "lbl_display"
+        Me.lbl_display.Size = New System.Drawing.Size(55, 13)
+        Me.lbl_display.TabIndex = 98
+        Me.lbl_display.Text = "lbl_display"
+        '
         'img_background
         '
         Me.img_background.ErrorImage = CType(resources.GetObject("img_background.ErrorImage"), System.Drawing.Image)
@@ -148,6 +159,7 @@ Partial Class frm_popup_call
         Me.Controls.Add(Me.img_sair)
         Me.Controls.Add(Me.img_background)
         Me.Controls.Add(Me.lbl_session_id)
+        Me.Controls.Add(Me.lbl_display)
         Me.Controls.Add(Me.lbl_selected_line)
         Me.Controls.Add(Me.Panel2)
         Me.ForeColor = System.Drawing.Color.SteelBlue
@@ -175,4 +187,5 @@ Partial Class frm_popup_call
     Friend WithEvents img_sair As PictureBox
     Friend WithEvents lbl_session_id As Label
     Friend WithEvents img_background As PictureBox
+    Friend WithEvents lbl_display As Label
 End Class

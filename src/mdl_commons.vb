@@ -198,6 +198,18 @@ Module mdl_commons
         End If
     End Sub
 
+    ''' <summary>
+    ''' Mensagem para o log de um código de retorno do SDK SIP (0 é sucesso, os erros são negativos).
+    ''' </summary>
+    Public Function display_error_message(code As Integer) As String
+        Select Case code
+            Case 0
+                Return "Operação realizada."
+            Case Else
+                Return "Falha na operação do SIP (código " & code.ToString & ")."
+        End Select
+    End Function
+
     Public Sub clean_sip_log()
         frm_sip_log.lst_sip_log.Items.Clear()
     End Sub
@@ -523,7 +535,7 @@ Module mdl_commons
 
     Public Sub writeExeption(ExLog As Exception)
         Dim errorMessage As String = ExLog.Message.ToString()
-        Dim currentMethod As String = (New StackTrace(ExLog)).GetFrame(0).GetMethod().Name
+        Dim currentMethod As String = (New StackTrace(ExLog)).GetFrame(0).GetMethod()?.Name
         Dim folder As String = getExeceptionLogFolder()
         Dim data As DateTime = DateAndTime.Now
         Dim errorString As String = " ----------------------------------- " & vbNewLine &

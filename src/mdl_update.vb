@@ -9,6 +9,11 @@ Module mdl_update
     Public sf_version As String = up_sfv & "." & up_sfs & "." & up_sfp
     Public up_check_url As String = "download.example/softwares/checa_update?"
     Public disable_updates As Boolean = False
+    ' Cópias dos ajustes de áudio e codecs que reset_settings_update guarda durante o My.Settings.Reset().
+    Dim _audio_aec_, _audio_agc_, _audio_ans_, _audio_cgn_, _audio_vad_, _disable_dsp_ As Boolean
+    Dim _audiocodec_pcmu_, _audiocodec_pcma_, _audiocodec_g729_, _audiocodec_opus_, _audiocodec_ilbc_ As Boolean
+    Dim _audiocodec_gsm_, _audiocodec_amr_, _audiocodec_g722_, _audiocodec_g7221_, _audiocodec_speex_ As Boolean
+    Dim _videocodec_h263_, _videocodec_h2631998_, _videocodec_h264_, _videocodec_vp8_ As Boolean
 
     ''' <summary>
     ''' Returns False only when the server sent an update, stored in up_dw_nv and up_dw_url. It
