@@ -1,0 +1,117 @@
+Imports System.Reflection
+
+' Contacts and call history (cls_local_data, SQLite under the test HOME) through the main window's panels.
+Public Class LocalDataTests
+    Implements IDisposable
+
+    Private f As frm_softphone = StartMainWindow()
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        CloseMainWindow()
+    End Sub
+
+    Private Sub SalvarContato(nome As String, numero As String)
+        f.btContacts.PerformClick()
+        Clique(f.img_add_contato)
+        f.txt_add_contato_nome.Text = nome
+        f.txt_add_contato_telefone.Text = numero
+        f.cmd_salvar_contato.PerformClick()
+    End Sub
+
+    ' Name and number of each contact card, top to bottom.
+    Private Function Cartoes() As List(Of String)
+        Return f.pnl_contact_list.Controls.OfType(Of ucContato).OrderBy(Function(c) c.Top).
+            Select(Function(c) c.lbl_nome.Text & "|" & c.lbl_display_number.Text).ToList()
+    End Function
+
+    <Fact>
+    Public Sub AddedContactIsListedAndFoundBySearch()
+        SalvarContato("Zelia Prado", "5510001")
+        SalvarContato("Abel Prado", "5510002")
+
+        f.txt_search.Text = "Pra"
+        Assert.Equal({"Abel Prado|5510002", "Zelia Prado|5510001"}, Cartoes())
+        f.txt_search.Text = "510001"
+        Assert.Equal({"Zelia Prado|5510001"}, Cartoes())
+    End Sub
+
+    <Fact>
+    Public Sub ContactCardEditsAndDeletesIt()
+        SalvarContato("Caio Lemos", "5520001")
+        f.txt_search.Text = "Lem"
+        Clique(f.pnl_contact_list.Controls.OfType(Of ucContato).Single().lbl_nome)
+        f.txt_editar_contato_nome.Text = "Caio Lemes"
+        f.txt_editar_contato_numero.Text = "5520002"
+        f.cmd_editar_contato_salvar.PerformClick()
+        Assert.Contains("Caio Lemes|5520002", Cartoes())
+        Assert.DoesNotContain("Caio Lemos|5520001", Cartoes())
+
+        Clique(f.pnl_contact_list.Controls.OfType(Of ucContato).Single(Function(c) c.lbl_nome.Text = "Caio Lemes").lbl_display_number)
+        f.cmd_apagar_contato.PerformClick()
+        Assert.DoesNotContain("Caio Lemes|5520002", Cartoes())
+    End Sub
+
+    <Fact>
+    Public Sub CsvImportCountsLinesWithoutNumberAsErrors()
+        Dim csv = Path.GetTempFileName()
+        File.WriteAllLines(csv, {"Dora Vaz;5560001", "Edu Vaz;", "Fabio Vaz;5560002"})
+        f.btContacts.PerformClick()
+        Clique(f.img_add_contato)
+        f.tab_contatos.SelectedTab = f.tab_contato_importar
+        f.txt_importar_conatos_arquivo.Text = csv
+
+        Dim mensagem = FecharMsgBox(Sub() f.cmd_importar_contatos.PerformClick())
+
+        Assert.Equal("Importação concluida" & vbNewLine & "Importados: 2 Erros: 1", mensagem)
+        f.txt_search.Text = "Vaz"
+        Assert.Equal({"Dora Vaz|5560001", "Fabio Vaz|5560002"}, Cartoes())
+    End Sub
+
+    <Fact>
+    Public Sub HistoryShowsContactNamesNewestFirst()
+        Using pbx As New Pbx("--user", "202:senha")
+            UseAccount(pbx, "202", "senha")
+            f = StartMainWindow()
+            Assert.True(WaitFor(Function() f._SIPLogined), "not registered")
+            SalvarContato("Gil Souto", "5570001")
+            f.lbl_display.Text = "5570001"
+            Clique(f.img_novo_chamar)
+            Assert.True(pbx.WaitLine("INVITE 5570001"))
+            Clique(f.btn_chamando_desligar)
+            pbx.Send("call 202 5570009")
+            Assert.True(WaitFor(Function() f.pnl_novo_atender.Left = 0))
+            Clique(f.btn_desligar)
+
+            f.btHistory.PerformClick()
+            Dim cartoes = f.pnl_call_history.Controls.OfType(Of ucCallHistory).OrderBy(Function(c) c.Top).
+                Select(Function(c) c.lbl_nome.Text & "|" & c.lbl_display_number.Text).Take(2)
+            Assert.Equal({"5570009|5570009", "Gil Souto|5570001"}, cartoes)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AgendaMatchesLongNumbersByTheirLastEightDigits()
+        SalvarContato("Hugo Celular", "11987650001")
+        Assert.Equal("Hugo Celular", f.pega_nome_agenda("987650001"))
+        Assert.Equal("50001", f.pega_nome_agenda("50001"))
+    End Sub
+
+    ' Runs the action while closing the message box it shows; returns the box's text.
+    Private Function FecharMsgBox(acao As Action) As String
+        Dim texto As String = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each janela As Form In Application.OpenForms
+                                   If janela.GetType().Name = "MessageBoxForm" Then
+                                       texto = janela.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(janela)
+                                       janela.Close()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        acao()
+        t.Dispose()
+        Return texto
+    End Function
+End Class
