@@ -1,41 +1,31 @@
 ' Registration watchdog (tmr_register_track → mdl_controle_registro), with a short registration interval.
 Public Class ControleRegistroTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
     Public Sub New()
-        SOFTPHONE.My.Settings.Reset()
         SOFTPHONE.My.Settings.tempo_registro = 4
         ' The same version: no settings reset at start.
         SOFTPHONE.My.Settings.softphone_versao = sf_version
         servidor_sip_registrar = 1
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseMainWindow()
-        SOFTPHONE.My.Settings.Reset()
-    End Sub
-
     <Fact>
     Public Sub RegistersAgainAfterThePbxDropsTheRegistration()
-        Dim pbx As New Pbx("--user", "1001:senha")
-        Try
-            UseAccount(pbx, "1001", "senha")
-            Dim f = StartMainWindow()
-            Assert.True(pbx.WaitLine("REGISTER 1001 ok"))
+        pbx = New Pbx("--user", "1001:senha")
+        UseAccount(pbx, "1001", "senha")
+        Dim f = StartMainWindow()
+        Assert.True(pbx.WaitLine("REGISTER 1001 ok"))
 
-            ' The PBX starts again without the extension: the next refresh is refused.
-            pbx.Dispose()
-            pbx = New Pbx(pbx.SipPort, pbx.HttpPort, {})
-            Assert.True(WaitFor(Function() Not f._SIPLogined))
+        ' The PBX starts again without the extension: the next refresh is refused.
+        pbx.Dispose()
+        pbx = New Pbx(pbx.SipPort, pbx.HttpPort, {})
+        Assert.True(WaitFor(Function() Not f._SIPLogined))
 
-            ' With the extension back, the watchdog registers again by itself.
-            pbx.Dispose()
-            pbx = New Pbx(pbx.SipPort, pbx.HttpPort, {"--user", "1001:senha"})
-            Assert.True(pbx.WaitLine("REGISTER 1001 ok", 20))
-            Assert.True(WaitFor(Function() f._SIPLogined))
-        Finally
-            pbx.Dispose()
-        End Try
+        ' With the extension back, the watchdog registers again by itself.
+        pbx.Dispose()
+        pbx = New Pbx(pbx.SipPort, pbx.HttpPort, {"--user", "1001:senha"})
+        Assert.True(pbx.WaitLine("REGISTER 1001 ok", 20))
+        Assert.True(WaitFor(Function() f._SIPLogined))
     End Sub
 
     <Fact>

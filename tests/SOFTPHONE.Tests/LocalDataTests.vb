@@ -1,14 +1,8 @@
-Imports System.Reflection
-
 ' Contacts and call history (cls_local_data, SQLite under the test HOME) through the main window's panels.
 Public Class LocalDataTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
     Private f As frm_softphone = StartMainWindow()
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseMainWindow()
-    End Sub
 
     Private Sub SalvarContato(nome As String, numero As String)
         f.btContacts.PerformClick()
@@ -69,24 +63,20 @@ Public Class LocalDataTests
 
     <Fact>
     Public Sub HistoryShowsContactNamesNewestFirst()
-        Using pbx As New Pbx("--user", "202:senha")
-            UseAccount(pbx, "202", "senha")
-            f = StartMainWindow()
-            Assert.True(WaitFor(Function() f._SIPLogined), "not registered")
-            SalvarContato("Gil Souto", "5570001")
-            f.lbl_display.Text = "5570001"
-            Clique(f.img_novo_chamar)
-            Assert.True(pbx.WaitLine("INVITE 5570001"))
-            Clique(f.btn_chamando_desligar)
-            pbx.Send("call 202 5570009")
-            Assert.True(WaitFor(Function() f.pnl_novo_atender.Left = 0))
-            Clique(f.btn_desligar)
+        f = StartRegistered("202")
+        SalvarContato("Gil Souto", "5570001")
+        f.lbl_display.Text = "5570001"
+        Clique(f.img_novo_chamar)
+        Assert.True(pbx.WaitLine("INVITE 5570001"))
+        Clique(f.btn_chamando_desligar)
+        pbx.Send("call 202 5570009")
+        Assert.True(WaitFor(Function() f.pnl_novo_atender.Left = 0))
+        Clique(f.btn_desligar)
 
-            f.btHistory.PerformClick()
-            Dim cartoes = f.pnl_call_history.Controls.OfType(Of ucCallHistory).OrderBy(Function(c) c.Top).
-                Select(Function(c) c.lbl_nome.Text & "|" & c.lbl_display_number.Text).Take(2)
-            Assert.Equal({"5570009|5570009", "Gil Souto|5570001"}, cartoes)
-        End Using
+        f.btHistory.PerformClick()
+        Dim cartoes = f.pnl_call_history.Controls.OfType(Of ucCallHistory).OrderBy(Function(c) c.Top).
+            Select(Function(c) c.lbl_nome.Text & "|" & c.lbl_display_number.Text).Take(2)
+        Assert.Equal({"5570009|5570009", "Gil Souto|5570001"}, cartoes)
     End Sub
 
     <Fact>
@@ -95,23 +85,4 @@ Public Class LocalDataTests
         Assert.Equal("Hugo Celular", f.pega_nome_agenda("987650001"))
         Assert.Equal("50001", f.pega_nome_agenda("50001"))
     End Sub
-
-    ' Runs the action while closing the message box it shows; returns the box's text.
-    Private Function FecharMsgBox(acao As Action) As String
-        Dim texto As String = Nothing
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each janela As Form In Application.OpenForms
-                                   If janela.GetType().Name = "MessageBoxForm" Then
-                                       texto = janela.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(janela)
-                                       janela.Close()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        acao()
-        t.Dispose()
-        Return texto
-    End Function
 End Class

@@ -3,23 +3,12 @@ Imports System.Reflection
 
 ' The main window as a user meets it: its size, its screens behind the bottom menu, and the keypad.
 Public Class MainWindowTests
-    Implements IDisposable
-
-    Public Sub New()
-        SOFTPHONE.My.Settings.Reset()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseMainWindow()
-        SOFTPHONE.My.Settings.Reset()
-    End Sub
+    Inherits MainWindowTest
 
     <Fact>
     Public Sub OpensRegisteredAtItsFixedSizeOnTheKeypad()
         Using pbx As New Pbx("--user", "1001:senha")
-            UseAccount(pbx, "1001", "senha")
-            Dim f = StartMainWindow()
-            Assert.True(WaitFor(Function() f.lbl_ramal.Text = "1001"))
+            Dim f = Registra(pbx)
 
             Assert.Equal(New Size(300, 537), f.Size)
             Assert.Equal(f.Size, f.MaximumSize)

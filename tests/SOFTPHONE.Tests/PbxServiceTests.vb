@@ -1,10 +1,7 @@
-Imports System.Reflection
-
 ' The PBX's web service and the update server as the tray drives them: update check, admin login, extension permissions.
 Public Class PbxServiceTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Private pbx As Pbx
     Private ReadOnly Telas As SOFTPHONE.My.MyProject.MyForms = SOFTPHONE.My.MyProject.Forms
     Private ReadOnly urlOriginal As String = up_check_url
 
@@ -16,14 +13,12 @@ Public Class PbxServiceTests
         StartMainWindow()
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         For Each janela As Form In {Telas.m_frm_check_update, Telas.m_frm_sf_update, Telas.m_frm_autentica_usuario, Telas.m_frm_basic_settings}
             janela?.Hide()
         Next
-        CloseMainWindow()
-        pbx?.Dispose()
+        MyBase.Dispose()
         up_check_url = urlOriginal
-        SOFTPHONE.My.Settings.Reset()
     End Sub
 
     <Fact>
@@ -98,23 +93,4 @@ Public Class PbxServiceTests
         Assert.False(mod_systray.mnudnd.Enabled)
         Assert.True(mod_systray.mnucwf.Enabled)
     End Sub
-
-    ' Runs the action while closing the message box it shows; returns the box's text.
-    Private Function FecharMsgBox(acao As Action) As String
-        Dim texto As String = Nothing
-        Dim t As New Timer With {.Interval = 100}
-        AddHandler t.Tick, Sub()
-                               For Each janela As Form In Application.OpenForms
-                                   If janela.GetType().Name = "MessageBoxForm" Then
-                                       texto = janela.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(janela)
-                                       janela.Close()
-                                       Exit For
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
-        acao()
-        t.Dispose()
-        Return texto
-    End Function
 End Class

@@ -2,20 +2,18 @@ Imports System.Diagnostics
 
 ' Screen recording during calls (mdl_record_screen): an ffmpeg child process per recording.
 Public Class RecordScreenTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
     Private ReadOnly pasta As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
 
     Public Sub New()
-        SOFTPHONE.My.Settings.Reset()
         SOFTPHONE.My.Settings.record_screen = True
         SOFTPHONE.My.Settings.record_screen_path = pasta
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
         start_stop_record_scrren(False)
-        CloseMainWindow()
-        SOFTPHONE.My.Settings.Reset()
+        MyBase.Dispose()
     End Sub
 
     Private Shared Function Gravadores() As Integer

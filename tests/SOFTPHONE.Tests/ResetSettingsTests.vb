@@ -1,16 +1,10 @@
 ' The first start of a new version resets the settings (reset_settings_update) but keeps the account and codecs.
 Public Class ResetSettingsTests
-    Implements IDisposable
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseMainWindow()
-        SOFTPHONE.My.Settings.Reset()
-    End Sub
+    Inherits MainWindowTest
 
     <Fact>
     Public Sub NewVersionStartsWithDefaultsKeepingTheAccountAndCodecs()
         Using pbx As New Pbx("--user", "1001:senha")
-            SOFTPHONE.My.Settings.Reset()
             UseAccount(pbx, "1001", "senha")
             SOFTPHONE.My.Settings.softphone_versao = "1.2.36"
             SOFTPHONE.My.Settings.audiocodec_opus = False

@@ -1,27 +1,8 @@
-Imports System.Reflection
-
 ' Line state (PortSIP.Session) as the main window drives it, against the PBX stand-in.
 Public Class SessionTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Private ReadOnly pbx As New Pbx("--user", "201:senha")
-    Private ReadOnly f As frm_softphone
-
-    Public Sub New()
-        Try
-            UseAccount(pbx, "201", "senha")
-            f = StartMainWindow()
-            Assert.True(WaitFor(Function() f._SIPLogined), "not registered")
-        Catch
-            Dispose()
-            Throw
-        End Try
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseMainWindow()
-        pbx.Dispose()
-    End Sub
+    Private ReadOnly f As frm_softphone = StartRegistered("201")
 
     Private Function Estado(linha As Integer) As String
         Return f._CallSessions(linha).wn_get_session_state()
@@ -92,10 +73,3 @@ Public Class SessionTests
         Assert.Equal(s.wn_get_session_score(), s.wn_get_session_status()(7))
     End Sub
 End Class
-
-Friend Module Cliques
-    ' A click as the user makes it on controls without PerformClick (PictureBox, Label).
-    Sub Clique(c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-    End Sub
-End Module

@@ -3,60 +3,23 @@ Imports System.Reflection
 ' The call features behind the in-call buttons, the tray menu and the dial codes, through the main window,
 ' the SIP stand-in and the PBX stand-in.
 Public Class SipFeatureTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
     Private ReadOnly pasta As String = Path.Combine(Path.GetTempPath(), "sipfeat-" & Guid.NewGuid().ToString("N"))
 
     Public Sub New()
-        SOFTPHONE.My.Settings.Reset()
         Directory.CreateDirectory(pasta)
     End Sub
 
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseMainWindow()
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         With SOFTPHONE.My.MyProject.Forms
             .frm_transfer = Nothing
             .frm_mediaplayer = Nothing
             .frm_estatisticas = Nothing
         End With
-        SOFTPHONE.My.Settings.Reset()
         Directory.Delete(pasta, True)
     End Sub
-
-    Private Shared Sub Clica(c As Control)
-        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
-    End Sub
-
-    Private Shared Function Registra(pbx As Pbx) As frm_softphone
-        UseAccount(pbx, "1001", "senha")
-        Dim f = StartMainWindow()
-        Assert.True(WaitFor(Function() f.lbl_ramal.Text = "1001"))
-        Return f
-    End Function
-
-    ' Types the number on the keypad and presses the call button.
-    Private Shared Sub Disca(f As frm_softphone, numero As String)
-        Dim teclas = {f.btn_key_0, f.btn_key_1, f.btn_key_2, f.btn_key_3, f.btn_key_4, f.btn_key_5, f.btn_key_6, f.btn_key_7, f.btn_key_8, f.btn_key_9}
-        For Each c In numero
-            If c = "*"c Then f.btn_key_ast.PerformClick() Else If c = "#"c Then f.btn_key_sharp.PerformClick() Else teclas(AscW(c) - 48).PerformClick()
-        Next
-        Clica(f.img_novo_chamar)
-    End Sub
-
-    ' Dials the number and has the PBX answer it; the in-call panel comes up.
-    Private Shared Sub LigaAtendida(f As frm_softphone, pbx As Pbx, numero As String)
-        Dim de = pbx.Lines.Count
-        Disca(f, numero)
-        Assert.True(pbx.WaitLine("INVITE " & numero & " from 1001", 10, de))
-        pbx.Send("answer")
-        Assert.True(WaitFor(Function() f.pnl_em_chamada.Left = 0))
-    End Sub
-
-    Private Shared Function Linhas(pbx As Pbx, de As Integer, inicio As String) As String()
-        SyncLock pbx.Lines
-            Return pbx.Lines.Skip(de).Where(Function(l) l.StartsWith(inicio)).ToArray()
-        End SyncLock
-    End Function
 
     ' The input scaling the SDK holds for the session of the current line.
     Private Shared Function EscalaNoSdk(f As frm_softphone) As Integer
@@ -71,11 +34,11 @@ Public Class SipFeatureTests
             Dim f = Registra(pbx)
             LigaAtendida(f, pbx, "2002")
 
-            Clica(f.btn_Mute)
+            Clique(f.btn_Mute)
             Assert.Same(f.img_mudo_ativo.Image, f.btn_Mute.Image)
             Assert.Equal(0, EscalaNoSdk(f))
 
-            Clica(f.btn_Mute)
+            Clique(f.btn_Mute)
             Assert.Same(f.img_mudo.Image, f.btn_Mute.Image)
             Assert.Equal(100, EscalaNoSdk(f))
         End Using
@@ -91,18 +54,18 @@ Public Class SipFeatureTests
                 Dim f = Registra(pbx)
                 LigaAtendida(f, pbx, "2002")
 
-                Clica(f.btn_Transfer)
+                Clique(f.btn_Transfer)
                 Assert.Equal(0, f.pnl_transferir_contato.Left)
                 f.txt_search_transferencia.Text = "Ana Transf"
                 Dim cartao = f.pnl_contact_list_transferencia.Controls.OfType(Of ucContato)().Single()
                 Dim de = pbx.Lines.Count
-                Clica(cartao.img_call)
+                Clique(cartao.img_call)
 
                 Assert.True(pbx.WaitLine("DTMF #", 10, de))
                 Assert.Equal("*22003#", String.Concat(Linhas(pbx, de, "DTMF ").Select(Function(l) l.Substring(5))))
                 Assert.Equal("Completar", f.lbl_acao_transferir_busca.Text)
 
-                Clica(f.btn_transferir_contato)
+                Clique(f.btn_transferir_contato)
                 Assert.True(pbx.WaitLine("BYE 1001", 10, de))
                 Assert.True(WaitFor(Function() f.pnl_transferir_contato.Left = -500))
             End Using
@@ -117,19 +80,19 @@ Public Class SipFeatureTests
             Dim f = Registra(pbx)
             LigaAtendida(f, pbx, "2002")
             Dim de = pbx.Lines.Count
-            Clica(f.btn_NewCall)
+            Clique(f.btn_NewCall)
             Assert.True(pbx.WaitLine("HOLD 1001", 10, de))
             LigaAtendida(f, pbx, "2003")
             Assert.True(WaitFor(Function() f.lbl_addCall.Text = "Conferencia"))
 
             de = pbx.Lines.Count
-            Clica(f.btn_NewCall)
+            Clique(f.btn_NewCall)
             Assert.Equal("Separar", f.lbl_addCall.Text)
             Assert.True(pbx.WaitLine("RESUME 1001", 10, de))
             Assert.Equal("UP UP", f._CallSessions(1).wn_get_session_state() & " " & f._CallSessions(2).wn_get_session_state())
 
             de = pbx.Lines.Count
-            Clica(f.btn_NewCall)
+            Clique(f.btn_NewCall)
             Assert.Equal("Conferencia", f.lbl_addCall.Text)
             Assert.True(WaitFor(Function() Linhas(pbx, de, "HOLD 1001").Length = 2))
         End Using
@@ -161,9 +124,9 @@ Public Class SipFeatureTests
             Dim f = Registra(pbx)
             pbx.Send("call 1001 5511999990000 Maria")
             Assert.True(WaitFor(Function() f.pnl_novo_atender.Left = 0))
-            Clica(f.btn_atender)
+            Clique(f.btn_atender)
             WaitFor(Function() False, 1)
-            Clica(f.btn_em_chamada_desligar)
+            Clique(f.btn_em_chamada_desligar)
             Assert.True(pbx.WaitLine("BYE 1001"))
         End Using
 
@@ -241,17 +204,11 @@ Public Class SipFeatureTests
         Using pbx As New Pbx("--user", "1001:senha")
             Dim f = Registra(pbx)
             Dim dialogo = SOFTPHONE.My.MyProject.Forms.frm_transfer
-            ' The tray opens the forwarding dialog modally: a timer fills it in as the user would.
-            Using t As New Timer With {.Interval = 100}
-                AddHandler t.Tick, Sub()
-                                       If Not dialogo.Visible Then Return
-                                       t.Stop()
-                                       dialogo.txt_destino.Text = "2002"
-                                       dialogo.cmd_ok.PerformClick()
-                                   End Sub
-                t.Start()
-                mod_systray.mnucwf.PerformClick()
-            End Using
+            ' The tray opens the forwarding dialog modally: it is filled in as the user would.
+            NoDialogo(dialogo, Sub()
+                                   dialogo.txt_destino.Text = "2002"
+                                   dialogo.cmd_ok.PerformClick()
+                               End Sub, Sub() mod_systray.mnucwf.PerformClick())
             Assert.Equal("Desvio", dialogo.lbl_acao.Text)
             Assert.Same(f.img_lib_menu_item_on.Image, mod_systray.mnucwf.Image)
 

@@ -1,6 +1,7 @@
 Imports System.Diagnostics
 
 Public Class StartupTests
+    Inherits MainWindowTest
 
     <Fact>
     Public Sub ProgramStartsAndShowsItsMainWindow()
@@ -16,7 +17,6 @@ Public Class StartupTests
         Dim f = StartMainWindow()
         Assert.True(f.Visible)
         Assert.Equal(f.APP_NAME, f.Text)
-        CloseMainWindow()
     End Sub
 
     ' Every form and control whose designer reads the resource file is built and shown.
@@ -36,6 +36,5 @@ Public Class StartupTests
             End If
             c.Dispose()
         Next
-        CloseMainWindow()
     End Sub
 End Class

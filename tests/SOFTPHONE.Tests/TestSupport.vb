@@ -1,6 +1,7 @@
 Imports System.Diagnostics
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Reflection
 
 ' Forms created by two tests at once crash Mono's font code now and then: run one test at a time.
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
@@ -69,7 +70,110 @@ Public Module TestSupport
         f.Dispose()
         SOFTPHONE.My.MyProject.Forms.frm_softphone = Nothing
     End Sub
+
+    ' The main window registered as extension 1001 of the PBX stand-in: the extension shows on it.
+    Public Function Registra(pbx As Pbx) As frm_softphone
+        UseAccount(pbx, "1001", "senha")
+        Dim f = StartMainWindow()
+        Assert.True(WaitFor(Function() f.lbl_ramal.Text = "1001"), "not registered")
+        Return f
+    End Function
+
+    ' A click as the user makes it on controls without PerformClick (PictureBox, Label).
+    Public Sub Clique(c As Control)
+        GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ' Types the number on the keypad and presses the call button.
+    Public Sub Disca(f As frm_softphone, numero As String)
+        Dim teclas = {f.btn_key_0, f.btn_key_1, f.btn_key_2, f.btn_key_3, f.btn_key_4, f.btn_key_5, f.btn_key_6, f.btn_key_7, f.btn_key_8, f.btn_key_9}
+        For Each c In numero
+            If c = "*"c Then f.btn_key_ast.PerformClick() Else If c = "#"c Then f.btn_key_sharp.PerformClick() Else teclas(AscW(c) - 48).PerformClick()
+        Next
+        Clique(f.img_novo_chamar)
+    End Sub
+
+    ' Dials the number and has the PBX answer it; the in-call panel comes up.
+    Public Sub LigaAtendida(f As frm_softphone, pbx As Pbx, numero As String)
+        Dim de = pbx.Lines.Count
+        Disca(f, numero)
+        Assert.True(pbx.WaitLine("INVITE " & numero & " from 1001", 10, de))
+        pbx.Send("answer")
+        Assert.True(WaitFor(Function() f.pnl_em_chamada.Left = 0))
+    End Sub
+
+    ' The PBX's output lines from line `de` on that start with the text.
+    Public Function Linhas(pbx As Pbx, de As Integer, inicio As String) As String()
+        SyncLock pbx.Lines
+            Return pbx.Lines.Skip(de).Where(Function(l) l.StartsWith(inicio)).ToArray()
+        End SyncLock
+    End Function
+
+    ' Runs `acao` on the dialog once it is up: the program opens it modally, so a timer acts in its loop.
+    Public Sub NoDialogo(dialogo As Form, acao As Action, abre As Action)
+        Using t As New Timer With {.Interval = 100}
+            AddHandler t.Tick, Sub()
+                                   If Not dialogo.Visible Then Return
+                                   t.Stop()
+                                   acao()
+                               End Sub
+            t.Start()
+            abre()
+        End Using
+    End Sub
+
+    ' Runs the action while closing the message box it shows; returns the box's text.
+    Public Function FecharMsgBox(acao As Action) As String
+        Dim texto As String = Nothing
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each janela As Form In Application.OpenForms
+                                   If janela.GetType().Name = "MessageBoxForm" Then
+                                       texto = janela.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(janela)
+                                       janela.Close()
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        acao()
+        t.Dispose()
+        Return texto
+    End Function
 End Module
+
+' A test class around the main window: the settings start from their defaults, and after each test the window
+' and the PBX stand-in in `pbx` are closed and the settings put back.
+Public MustInherit Class MainWindowTest
+    Implements IDisposable
+
+    Protected pbx As Pbx
+
+    Public Sub New()
+        SOFTPHONE.My.Settings.Reset()
+    End Sub
+
+    ' A PBX stand-in with the extension (password "senha") and the main window logged in to it. If a step fails,
+    ' what was started is closed at once: xunit disposes no test object whose constructor threw.
+    Protected Function StartRegistered(user As String) As frm_softphone
+        Try
+            pbx = New Pbx("--user", user & ":senha")
+            UseAccount(pbx, user, "senha")
+            Dim f = StartMainWindow()
+            Assert.True(WaitFor(Function() f._SIPLogined), "not registered")
+            Return f
+        Catch
+            Dispose()
+            Throw
+        End Try
+    End Function
+
+    Public Overridable Sub Dispose() Implements IDisposable.Dispose
+        CloseMainWindow()
+        pbx?.Dispose()
+        SOFTPHONE.My.Settings.Reset()
+    End Sub
+End Class
 
 ' The PBX stand-in of stubs/pbx run as its own process; its standard output is kept line by line.
 Public Class Pbx

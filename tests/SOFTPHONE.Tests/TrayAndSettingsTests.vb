@@ -4,14 +4,10 @@ Imports Microsoft.Win32
 ' The tray menu, the audio menu, the settings screens, links and the exit dialog, through the main window
 ' against the PBX stand-in.
 Public Class TrayAndSettingsTests
-    Implements IDisposable
+    Inherits MainWindowTest
 
-    Public Sub New()
-        SOFTPHONE.My.Settings.Reset()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        CloseMainWindow()
+    Public Overrides Sub Dispose()
+        MyBase.Dispose()
         With SOFTPHONE.My.MyProject.Forms
             .frm_sobre = Nothing
             .frm_confirmacao = Nothing
@@ -20,36 +16,6 @@ Public Class TrayAndSettingsTests
             .frm_settings = Nothing
             .frm_sip_log = Nothing
         End With
-        SOFTPHONE.My.Settings.Reset()
-    End Sub
-
-    Private Shared Function Registra(pbx As Pbx) As frm_softphone
-        UseAccount(pbx, "1001", "senha")
-        Dim f = StartMainWindow()
-        Assert.True(WaitFor(Function() f.lbl_ramal.Text = "1001"), "not registered")
-        Return f
-    End Function
-
-    ' Types on the keypad and presses the call button.
-    Private Shared Sub Disca(f As frm_softphone, numero As String)
-        Dim teclas = {f.btn_key_0, f.btn_key_1, f.btn_key_2, f.btn_key_3, f.btn_key_4, f.btn_key_5, f.btn_key_6, f.btn_key_7, f.btn_key_8, f.btn_key_9}
-        For Each c In numero
-            If c = "*"c Then f.btn_key_ast.PerformClick() Else If c = "#"c Then f.btn_key_sharp.PerformClick() Else teclas(AscW(c) - 48).PerformClick()
-        Next
-        Clique(f.img_novo_chamar)
-    End Sub
-
-    ' Runs `acao` on the dialog once it is up: the program opens it modally, so a timer acts in its loop.
-    Private Shared Sub NoDialogo(dialogo As Form, acao As Action, abre As Action)
-        Using t As New Timer With {.Interval = 100}
-            AddHandler t.Tick, Sub()
-                                   If Not dialogo.Visible Then Return
-                                   t.Stop()
-                                   acao()
-                               End Sub
-            t.Start()
-            abre()
-        End Using
     End Sub
 
     ' The microphone and speaker ids the SDK was last given.
@@ -90,10 +56,7 @@ Public Class TrayAndSettingsTests
             ' Chosen after the start: the first start of a new version puts the audio choices back to defaults.
             SOFTPHONE.My.Settings.audio_device_speaker_mic = 1
             SOFTPHONE.My.Settings.audio_device_speaker_speaker = 1
-            Disca(f, "2002")
-            Assert.True(pbx.WaitLine("INVITE 2002 from 1001"))
-            pbx.Send("answer")
-            Assert.True(WaitFor(Function() f.pnl_em_chamada.Left = 0))
+            LigaAtendida(f, pbx, "2002")
 
             GetType(Control).GetMethod("OnMouseUp", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f.btn_auto_falante, {New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)})
             Assert.True(mod_systray.audioModeMenu.Visible)
