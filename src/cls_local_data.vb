@@ -45,9 +45,9 @@ Public Class cls_local_data
         Return contatoBuscar(busca)
     End Function
 
-    ' Numeros com mais de 7 caracteres tambem casam pelos 8 ultimos (com ou sem DDD e o 9 do celular).
+    ' Numeros com mais de 7 caracteres tambem casam pelos 8 ultimos digitos (com ou sem DDD, o 9 do celular e a formatacao).
     Public Function contatoBuscarAgenda(numero As String, is_mobile As Boolean) As String
-        Dim lista = consulta("SELECT nome FROM contatos WHERE numero = @numero OR (@is_mobile AND substr(numero, -8) = substr(@numero, -8)) ORDER BY numero <> @numero LIMIT 1",
+        Dim lista = consulta("SELECT nome FROM contatos WHERE numero = @numero OR (@is_mobile AND substr(replace(replace(replace(replace(numero, '(', ''), ')', ''), '-', ''), ' ', ''), -8) = substr(@numero, -8)) ORDER BY numero <> @numero LIMIT 1",
                              "@numero", numero, "@is_mobile", is_mobile)
         If lista.Count = 0 Then Return ""
         Return lista(0)("nome")

@@ -28,7 +28,7 @@ Public Class frm_confirmacao
     End Sub
 
     Private Sub img_sair_Click(sender As Object, e As EventArgs) Handles img_sair.Click
-        Me.Hide()
+        Me.Close()
     End Sub
     Private Sub cmd_sair_Click(sender As Object, e As EventArgs) Handles cmd_sair.Click
         ' Errors are swallowed so unregistering and tray cleanup still run.
@@ -52,10 +52,10 @@ Public Class frm_confirmacao
     End Sub
     Private Sub cmd_minimizar_Click(sender As Object, e As EventArgs) Handles cmd_minimizar.Click
         frm_softphone.WindowState = FormWindowState.Minimized
-        Me.Hide()
+        Me.Close()
     End Sub
     Private Sub cmd_cancelar_Click(sender As Object, e As EventArgs) Handles cmd_cancelar.Click
-        Me.Hide()
+        Me.Close()
     End Sub
     Private Sub frm_confirmacao_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim s As New Size

@@ -32,7 +32,7 @@ Public Class frm_reset_settings
     End Sub
 
     Private Sub img_sair_Click(sender As Object, e As EventArgs) Handles img_sair.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmd_reset_softphone_Click(sender As Object, e As EventArgs) Handles cmd_reset_softphone.Click
@@ -43,7 +43,7 @@ Public Class frm_reset_settings
     End Sub
 
     Private Sub cmd_cancelar_Click(sender As Object, e As EventArgs) Handles cmd_cancelar.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
 End Class

@@ -40,11 +40,11 @@ Public Class frm_sobre
 
     Private Sub cmd_ok_Click(sender As Object, e As EventArgs) Handles cmd_ok.Click
         ' Hides instead of closing, so the form is not disposed and can be shown again.
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub img_sair_Click(sender As Object, e As EventArgs) Handles img_sair.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub img_header_Click(sender As Object, e As EventArgs) Handles img_header.Click

@@ -298,8 +298,11 @@ Partial Class frm_softphone
         Return New Panel With {.BackColor = Color.FromArgb(33, 32, 32), .ForeColor = Color.White}
     End Function
 
+    'A card that a wider font scaled up (as under Mono) is scaled back to the list's width, beside its scroll bar.
     Private Shared Function ListPanel() As FlowLayoutPanel
-        Return New FlowLayoutPanel With {.AutoScroll = True, .FlowDirection = FlowDirection.TopDown, .WrapContents = False}
+        Dim p As New FlowLayoutPanel With {.AutoScroll = True, .FlowDirection = FlowDirection.TopDown, .WrapContents = False}
+        AddHandler p.ControlAdded, Sub(s, e) e.Control.Scale(New SizeF(CSng(p.Width - SystemInformation.VerticalScrollBarWidth) / e.Control.Width, 1))
+        Return p
     End Function
 
     'Keypad key in a 3 x 4 grid; dark keys take the call screens' hover backgrounds.

@@ -316,9 +316,9 @@ Partial Public Class frm_softphone
         Else
             If _CallSessions(_CurrentlyLine).getSessionState() Then
                 _sdkLib.hangUp(_CallSessions(_CurrentlyLine).getSessionId())
+                on_hangup()
                 _CallSessions(_CurrentlyLine).reset()
                 add_sip_log("Chamada Finalizada", 0)
-                on_hangup()
                 softphone_parar_video()
                 hide_from_popup()
                 ' Once the last active channel ends, the microphone is unmuted so the next call

@@ -62,13 +62,9 @@ Partial Public Class frm_softphone
             str = str.Replace("<", "")
             str = str.Replace(">", "")
 
-            Dim pref As String = str.Substring(0, 4)
+            If str.StartsWith("sip:") Then str = str.Substring(4)
 
-            If pref = "sip:" Then str = str.Substring(4)
-
-            pref = str.Substring(0, 5)
-
-            If pref = "sips:" Then str = str.Substring(5)
+            If str.StartsWith("sips:") Then str = str.Substring(5)
 
             Dim arroba_pos As Integer = str.IndexOf("@")
 

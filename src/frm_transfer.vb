@@ -33,11 +33,11 @@ Public Class frm_transfer
     End Sub
 
     Private Sub img_sair_Click(sender As Object, e As EventArgs) Handles img_sair.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmd_cancel_Click(sender As Object, e As EventArgs) Handles cmd_cancel.Click
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub cmd_ok_Click(sender As Object, e As EventArgs) Handles cmd_ok.Click
@@ -55,7 +55,7 @@ Public Class frm_transfer
                 mnucwf.Image = frm_softphone.img_lib_menu_item_on.Image
             End If
         End If
-        Me.Hide()
+        Me.Close()
     End Sub
 
     Private Sub img_header_Click(sender As Object, e As EventArgs) Handles img_header.Click

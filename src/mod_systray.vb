@@ -145,8 +145,8 @@ Module mod_systray
     End Sub
 
     Public Sub sysTrayEnd()
-
-
+        frm_softphone.tray.Visible = False
+        frm_softphone.tray.Dispose()
     End Sub
 
     Private Sub mnuConfig_Click(sender As Object, e As EventArgs) Handles mnuConfig.Click

@@ -835,7 +835,7 @@ Namespace PortSIP
 
         ' ---------------------------------------------------------------- SDP
 
-        ' Our SDP: the answer to offer, or (offer Nothing) an offer of PCMU/PCMA/telephone-event.
+        ' Our SDP: the answer to offer, or (offer Nothing) an offer of the enabled PCMU/PCMA, in their order, and telephone-event.
         Private Function LocalSdp(s As CallSession, offer As Sdp) As String
             Dim pts As New List(Of Integer), te = 101, agreed = offer IsNot Nothing OrElse s.Answered
             If offer IsNot Nothing Then
@@ -851,8 +851,7 @@ Namespace PortSIP
                 If agreed Then
                     pts.Add(s.Media.PayloadType) : te = s.Media.DtmfPayloadType
                 Else
-                    Dim u = _codecs.IndexOf(AUDIOCODEC_TYPE.AUDIOCODEC_PCMU), a = _codecs.IndexOf(AUDIOCODEC_TYPE.AUDIOCODEC_PCMA)
-                    pts.AddRange(If(a >= 0 AndAlso (u < 0 OrElse a < u), {8, 0}, {0, 8}))
+                    pts.AddRange(_codecs.Where(Function(c) c = AUDIOCODEC_TYPE.AUDIOCODEC_PCMU OrElse c = AUDIOCODEC_TYPE.AUDIOCODEC_PCMA).Select(Function(c) CInt(c)).Distinct())
                 End If
             End If
             If te >= 0 Then pts.Add(te)

@@ -84,5 +84,7 @@ Public Class LocalDataTests
         SalvarContato("Hugo Celular", "11987650001")
         Assert.Equal("Hugo Celular", f.pega_nome_agenda("987650001"))
         Assert.Equal("50001", f.pega_nome_agenda("50001"))
+        SalvarContato("Ana Formatada", "(11) 98888-7777")
+        Assert.Equal("Ana Formatada", f.pega_nome_agenda("11988887777"))
     End Sub
 End Class

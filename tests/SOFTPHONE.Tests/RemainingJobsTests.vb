@@ -79,7 +79,9 @@ Public Class RemainingJobsTests
         f.cmd_salvar_contato.PerformClick()
         f.txt_search.Text = "Roc"
 
-        Clique(f.pnl_contact_list.Controls.OfType(Of ucContato).Single().img_call)
+        Dim cartao = f.pnl_contact_list.Controls.OfType(Of ucContato).Single()
+        Assert.InRange(cartao.Left + cartao.img_call.Right, 1, f.pnl_contact_list.ClientSize.Width)
+        Clique(cartao.img_call)
 
         Assert.True(pbx.WaitLine("INVITE 5580001 from 1001"))
         Assert.Equal(0, f.pnl_chamando.Left)

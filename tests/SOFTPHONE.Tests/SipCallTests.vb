@@ -63,6 +63,25 @@ Public Class SipCallTests
     End Sub
 
     <Fact>
+    Public Sub CallToAShortExtensionShowsItsNumber()
+        EmChamada("2002")
+        Assert.True(WaitFor(Function() f.lbl_em_chamada_display.Text = "2002"))
+    End Sub
+
+    <Fact>
+    Public Sub HangingUpHereOpensTheCtiUrlWithTheNumber()
+        EmChamada("5511999990007")
+        With SOFTPHONE.My.Settings
+            .cti_softphone = True
+            .cti_desligar = True
+            .cti_tipo = "Background"
+            .cti_url_desligar = $"http://127.0.0.1:{pbx.HttpPort}/des?n=[numero]&r=[ramal]"
+        End With
+        Clique(f.btn_em_chamada_desligar)
+        Assert.True(pbx.WaitLine("HTTP GET /des?n=5511999990007&r=1001"))
+    End Sub
+
+    <Fact>
     Public Sub OutgoingCallHungUpByTheFarEnd()
         EmChamada("5511999990002")
         pbx.Send("bye")
@@ -113,5 +132,15 @@ Public Class SipCallTests
         Assert.Equal("1*0#", f.lbl_dtmf.Text)
         Assert.True(pbx.WaitLine("DTMF #"))
         Assert.Equal({"DTMF 1", "DTMF *", "DTMF 0", "DTMF #"}, Linhas(pbx, 0, "DTMF"))
+    End Sub
+
+    <Fact>
+    Public Sub CallOffersNoG711CodecTheSettingsTurnedOff()
+        f = StartRegistered("1001")
+        SOFTPHONE.My.Settings.audiocodec_pcmu = False
+        SOFTPHONE.My.Settings.audiocodec_pcma = False
+        Disca(f, "2002")
+        Assert.True(pbx.WaitLine(">> SIP/2.0 488 Not Acceptable Here (INVITE)"))
+        Assert.Empty(Linhas(pbx, 0, "INVITE 2002"))
     End Sub
 End Class

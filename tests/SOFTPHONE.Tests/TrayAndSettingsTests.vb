@@ -176,7 +176,7 @@ Public Class TrayAndSettingsTests
 
     <Fact>
     Public Sub SobreFromTheTrayShowsTheVersion()
-        StartMainWindow()
+        Dim f = StartMainWindow()
         Dim sobre = SOFTPHONE.My.MyProject.Forms.frm_sobre
         Dim versao = ""
         NoDialogo(sobre, Sub()
@@ -185,6 +185,7 @@ Public Class TrayAndSettingsTests
                          End Sub, Sub() mod_systray.mnu_frm_sobre.PerformClick())
         Assert.Equal("v 1.2.37", versao)
         Assert.False(sobre.Visible)
+        Assert.True(f.Enabled, "main window left disabled")
     End Sub
 
     <Fact>
