@@ -39,7 +39,7 @@ Public Class frm_sobre
     End Sub
 
     Private Sub cmd_ok_Click(sender As Object, e As EventArgs) Handles cmd_ok.Click
-        ' Hides instead of closing, so the form is not disposed and can be shown again.
+        ' Close does not dispose a form shown with ShowDialog, so this instance (version label set at start) is shown again.
         Me.Close()
     End Sub
 

@@ -41,7 +41,7 @@ Public Class frm_transfer
     End Sub
 
     Private Sub cmd_ok_Click(sender As Object, e As EventArgs) Handles cmd_ok.Click
-        ' Blank or spaces-only input just hides the dialog; otherwise the untrimmed text is sent.
+        ' Blank or spaces-only input just closes the dialog; otherwise the untrimmed text is sent.
         If Not txt_destino.Text.Trim = "" Then
             ' The mode is read from the label: exactly "Transferir" transfers the call, and any
             ' other text switches forwarding on.
