@@ -62,6 +62,12 @@ Public Class frm_basic_settings
 
         End Try
 
+        Try
+            cbx_audio_ring.SelectedIndex = My.Settings.audio_device_ring
+        Catch ex As Exception
+
+        End Try
+
     End Sub
 
     Private Sub frm_basic_settings_Load(sender As Object, e As EventArgs) Handles MyBase.Load

@@ -93,8 +93,8 @@ Public Class frm_email_setting
         End If
 
         Dim emailPattern As String =
-            "^[a-z][a-z|0-9|]*([_][a-z|0-9]+)*([.][a-z|0-9]+([_][a-z|0-9]+)*)?@" +
-            "[a-z][a-z|0-9|]*\.([a-z][a-z|0-9]*(\.[a-z][a-z|0-9]*)?)$"
+            "^[a-z][a-z0-9]*([_][a-z0-9]+)*([.][a-z0-9]+([_][a-z0-9]+)*)?@" +
+            "[a-z][a-z0-9-]*\.([a-z][a-z0-9-]*(\.[a-z][a-z0-9-]*)?)$"
         Dim emailAddressMatch As System.Text.RegularExpressions.Match =
             System.Text.RegularExpressions.Regex.Match(txt_email.Text.Trim, emailPattern, System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         If emailAddressMatch.Success Then
@@ -111,7 +111,7 @@ Public Class frm_email_setting
         ' Lets the waiting panel paint before email_setup_sf is called from this thread.
         Application.DoEvents()
 
-        email_setup_sf(txt_email.Text)
+        email_setup_sf(txt_email.Text.Trim)
 
     End Sub
 
@@ -190,7 +190,7 @@ Public Class frm_email_setting
 
         ' CharacterCasing.Upper is set on each box, so typing "a1b2c3" sends "A1B2C3".
         Dim codigo_auth = txt_codigo_1.Text & txt_codigo_2.Text & txt_codigo_3.Text & txt_codigo_4.Text & txt_codigo_5.Text & txt_codigo_6.Text
-        Dim email = txt_email.Text
+        Dim email = txt_email.Text.Trim
 
         email_setup_sf_code(codigo_auth, email)
 
@@ -208,7 +208,7 @@ Public Class frm_email_setting
             pnl_final_message.BringToFront()
 
             Dim codigo_auth = txt_codigo_1.Text & txt_codigo_2.Text & txt_codigo_3.Text & txt_codigo_4.Text & txt_codigo_5.Text & txt_codigo_6.Text
-            Dim email = txt_email.Text
+            Dim email = txt_email.Text.Trim
 
             email_setup_sf_code(codigo_auth, email)
 

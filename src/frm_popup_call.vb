@@ -89,8 +89,8 @@ Public Class frm_popup_call
         ' The missed call is logged before rejectCall, so it is recorded even if the reject fails.
         add_call_history("PERDIDA", caller_id, call_caller_id_name)
 
-        ' SIP status 406 (Not Acceptable) is sent to the caller.
-        frm_softphone._sdkLib.rejectCall(idSession, 406)
+        ' SIP status 486 (Busy Here) is sent to the caller, as for every other rejected call.
+        frm_softphone._sdkLib.rejectCall(idSession, 486)
         'tratar a perda de qualquer forma
         frm_softphone._CallSessions(call_index).reset()
 

@@ -75,9 +75,10 @@ Public Class frm_settings
         txt_sip_password.Text = My.Settings.sip_password
         txt_sip_port.Text = My.Settings.sip_port.ToString
         txt_sip_server.Text = My.Settings.sip_server
-        ' With failover disabled, the second server box is locked and greyed and is not filled
-        ' from settings.
+        ' With failover disabled, the second server box is locked and greyed, and still shows the
+        ' stored server so that saving keeps it.
         If My.Settings.desabilitar_failover Then
+            txt_sip_server2.Text = My.Settings.sip_server2
             txt_sip_server2.Enabled = False
             txt_sip_server2.ReadOnly = True
             txt_sip_server2.BackColor = Color.WhiteSmoke
@@ -147,7 +148,7 @@ Public Class frm_settings
 
         chk_record_screen.Checked = My.Settings.record_screen
         txt_record_screen_path.Text = My.Settings.record_screen_path
-        txt_record_call_path.Text = My.Settings.record_call_path
+        txt_record_call_path.Text = get_audio_record_path()
         ' Forced auto-answer is always shown unchecked here and always saved as False in
         ' save_sip_settigns.
         chk_forcar_auto_atendimento.Checked = False
@@ -222,8 +223,7 @@ Public Class frm_settings
         My.Settings.sip_display_name = txt_sip_displayname.Text
         My.Settings.sip_domain = txt_sip_domain.Text
         My.Settings.sip_password = txt_sip_password.Text
-        ' CType throws on empty or non-numeric text, leaving the fields above changed in memory
-        ' but not saved. The same applies to the STUN port below.
+        ' cmdSaveSettings_Click has checked that both ports are numbers.
         My.Settings.sip_port = CType(txt_sip_port.Text, Integer)
         My.Settings.sip_server = txt_sip_server.Text
         My.Settings.sip_server2 = txt_sip_server2.Text
@@ -370,6 +370,11 @@ Public Class frm_settings
                 Return
             End If
 
+        End If
+
+        If Not IsNumeric(txt_sip_port.Text) Or Not IsNumeric(txt_stun_port.Text) Then
+            MsgBox("A porta deve ser informada em números", MsgBoxStyle.Information, "Atenção")
+            Return
         End If
 
         ' Order matters here. Save first, then deregister and restart against the server, reload
@@ -645,8 +650,7 @@ Public Class frm_settings
     End Sub
 
     Private Sub cmd_open_folder_audio_Click(sender As Object, e As EventArgs) Handles cmd_open_folder_audio.Click
-        fdl_brorwser.ShowDialog()
-        txt_record_call_path.Text = fdl_brorwser.SelectedPath
+        If fdl_brorwser.ShowDialog() = DialogResult.OK Then txt_record_call_path.Text = fdl_brorwser.SelectedPath
     End Sub
 
     Private Sub trk_record_frame_rate_Scroll(sender As Object, e As EventArgs) Handles trk_record_frame_rate.Scroll
@@ -673,8 +677,7 @@ Public Class frm_settings
     End Sub
 
     Private Sub cmd_open_folder_video_Click(sender As Object, e As EventArgs) Handles cmd_open_folder_video.Click
-        fdl_brorwser.ShowDialog()
-        txt_record_screen_path.Text = fdl_brorwser.SelectedPath
+        If fdl_brorwser.ShowDialog() = DialogResult.OK Then txt_record_screen_path.Text = fdl_brorwser.SelectedPath
     End Sub
 
     Private Sub frm_settings_Resize(sender As Object, e As EventArgs) Handles Me.Resize
@@ -686,13 +689,11 @@ Public Class frm_settings
     End Sub
 
     Private Sub cmd_open_folder_mediaplayer_Click_1(sender As Object, e As EventArgs) Handles cmd_open_folder_mediaplayer.Click
-        fdl_brorwser.ShowDialog()
-        txt_mediaplayer_path.Text = fdl_brorwser.SelectedPath
+        If fdl_brorwser.ShowDialog() = DialogResult.OK Then txt_mediaplayer_path.Text = fdl_brorwser.SelectedPath
     End Sub
 
     Private Sub cmd_tom_chamada_Click(sender As Object, e As EventArgs) Handles cmd_tom_chamada.Click
-        ringFileDialog.ShowDialog()
-        txt_ton_chamada.Text = ringFileDialog.FileName
+        If ringFileDialog.ShowDialog() = DialogResult.OK Then txt_ton_chamada.Text = ringFileDialog.FileName
 
     End Sub
 End Class

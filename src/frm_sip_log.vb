@@ -17,6 +17,7 @@ Public Class frm_sip_log
     End Sub
     Private Sub cmd_sair_Click(sender As Object, e As EventArgs) Handles cmd_sair.Click
         app_debug_level = 0
+        cbx_debug_level.SelectedIndex = 0
         frm_softphone.show_log_form = False
         Me.Hide()
     End Sub

@@ -112,7 +112,7 @@ Partial Public Class frm_softphone
                                                              "Contact", contactHeader, 500))
         result = _sdkLib.setInstanceId(config_app_uuid) 'REGISTER Contact header paramter "+sip.instance"
         result = _sdkLib.setUser(user, displayName, authName, pass, domain, server, sip_port, stun_server, stun_port, pcsc, userTLSCert)
-        result = _sdkLib.enableRport(True) 'enable the client symmetric response routing with RPORT.
+        If result = 0 Then result = _sdkLib.enableRport(True) 'enable the client symmetric response routing with RPORT.
 
         If (result <> 0) Then
             _sdkLib.unInitialize()
@@ -136,7 +136,7 @@ Partial Public Class frm_softphone
             result = _sdkLib.setKeepAliveTime(My.Settings.keep_alive)
         End If
 
-        result = _sdkLib.setRtpKeepAlive(False, 128, 5000)
+        If My.Settings.keep_alive = 0 Then result = _sdkLib.setRtpKeepAlive(False, 128, 5000)
         softphone_mute(False, False)
 
         UpdateAudioCodecs()
@@ -151,6 +151,7 @@ Partial Public Class frm_softphone
                 _sdkLib.unInitialize()
                 _sdkLib.releaseCallbackHandlers()
                 clean_sip_log()
+                Return
             End If
             add_sip_log("Registrando...", 0)
         End If
@@ -467,7 +468,10 @@ Partial Public Class frm_softphone
                         End If
                     End If
                 Case "CBX_UID"
-                    _CallSessions(_CurrentlyLine).setSessionUid(header_data(1).Trim)
+                    x = findSession(sessionId)
+                    If x <> -1 Then
+                        _CallSessions(x).setSessionUid(header_data(1).Trim)
+                    End If
                 Case "cti_id"
                     If tipo = "invite" Then
                         x = findSession(sessionId)

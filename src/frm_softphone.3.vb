@@ -129,7 +129,7 @@ Partial Public Class frm_softphone
                 _CurrentlyLine = callIdx
                 Try
 
-                    ComboBoxLines.SelectedIndex = _CurrentlyLine - 1
+                    Me.Invoke(Sub() ComboBoxLines.SelectedIndex = _CurrentlyLine - 1)
                 Catch ex As Exception
 
                 End Try
@@ -830,12 +830,12 @@ Partial Public Class frm_softphone
             session_state = _CallSessions(i).wn_get_session_state()
             Select Case session_state
                 Case "HOLD"
-                    softphone_seleciona_linha(i, False)
+                    softphone_seleciona_linha(i - 1, False)
                     softphone_espera()
                 Case "INCOMMING"
-                    softphone_seleciona_linha(i, False)
+                    softphone_seleciona_linha(i - 1, False)
                 Case "UP"
-                    softphone_seleciona_linha(i, False)
+                    softphone_seleciona_linha(i - 1, False)
                 Case Else
 
             End Select

@@ -196,7 +196,7 @@ Partial Public Class frm_softphone
             frm_popup_call.Top = Screen.PrimaryScreen.WorkingArea.Height - frm_popup_call.Height
             frm_popup_call.Left = Screen.PrimaryScreen.WorkingArea.Width - frm_popup_call.Width
 
-            frm_popup_call.Opacity = 20
+            frm_popup_call.Opacity = 0.2
 
             Application.DoEvents()
 

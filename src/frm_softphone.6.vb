@@ -504,9 +504,10 @@ Partial Public Class frm_softphone
 
         If total_linhas < 2 Then
             pnl_em_chamada.Left = -500
+        Else
+            pnl_em_chamada.Left = 0
         End If
 
-        pnl_em_chamada.Left = -500
         pnl_dtmf.Left = -500
 
     End Sub

@@ -239,6 +239,10 @@ Partial Public Class frm_softphone
         'this percedure will be called by the cmd_ok_Click sub or will be called separatedly
         ' it will store the data on the aplication configuration file
         ' it also will update the application config on miscalaneos form
+        If Not IsNumeric(txt_sip_port.Text) Then
+            MsgBox("A porta deve ser informada em números", MsgBoxStyle.Information, "Atenção")
+            Return
+        End If
         On Error Resume Next
         My.Settings.sip_username = txt_username.Text
         ' The auth name follows the username only if one was already set. An empty auth name stays
@@ -309,10 +313,17 @@ Partial Public Class frm_softphone
     End Sub
 
 
+    ' Removes the cards of a list and disposes them, so their window handles are freed.
+    Private Sub limpa_lista(lista As Control)
+        Do While lista.Controls.Count > 0
+            lista.Controls(0).Dispose()
+        Loop
+    End Sub
+
     Private Sub buscar_contatos(ByVal busca As String)
         Dim tipo As Integer = 0
         If tipo = 0 Then
-            pnl_contact_list.Controls.Clear()
+            limpa_lista(pnl_contact_list)
         Else
             list_contacts.BorderStyle = BorderStyle.None
             list_contacts.Clear()
@@ -406,7 +417,7 @@ Partial Public Class frm_softphone
 
     Private Sub buscar_historico(ByVal busca As String)
         Dim tipo As Integer = 0
-        pnl_call_history.Controls.Clear()
+        limpa_lista(pnl_call_history)
         Try
             Dim dao As New cls_local_data
             dao.inicialize()
@@ -525,58 +536,59 @@ Partial Public Class frm_softphone
                 pnl_aviso_importacao.BringToFront()
                 pnl_aviso_importacao.Visible = True
                 Application.DoEvents()
-                Dim MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(fileName)
+                Using MyReader As New Microsoft.VisualBasic.FileIO.TextFieldParser(fileName)
 
-                MyReader.Delimiters = New String() {";"}
-                MyReader.TextFieldType = FileIO.FieldType.Delimited
+                    MyReader.Delimiters = New String() {";"}
+                    MyReader.TextFieldType = FileIO.FieldType.Delimited
 
-                Dim linhas As Int32 = 0
-                Dim [imports] As Int32 = 0
-                Dim erros As Int32 = 0
-                Dim valida_pula As Boolean = False
-                Dim dao As New cls_local_data
-                dao.inicialize()
+                    Dim linhas As Int32 = 0
+                    Dim [imports] As Int32 = 0
+                    Dim erros As Int32 = 0
+                    Dim valida_pula As Boolean = False
+                    Dim dao As New cls_local_data
+                    dao.inicialize()
 
-                While Not MyReader.EndOfData
+                    While Not MyReader.EndOfData
 
-                    valida_pula = False
-                    linhas = linhas + 1
-                    Dim currentRow As String() = MyReader.ReadFields
+                        valida_pula = False
+                        linhas = linhas + 1
+                        Dim currentRow As String() = MyReader.ReadFields
 
-                    ' Each row needs at least two fields. "Ana;1234" is imported and "Ana;" counts
-                    ' as an error. A row with one field throws here and aborts the rest of the
-                    ' file. Rows already inserted stay stored. Fields after the second are
-                    ' ignored.
-                    name = currentRow(0)
-                    number = currentRow(1)
-                    If name.Trim = "" Then
-                        valida_pula = True
-                    End If
+                        ' Each row needs at least two fields. "Ana;1234" is imported and "Ana;" counts
+                        ' as an error. A row with one field throws here and aborts the rest of the
+                        ' file. Rows already inserted stay stored. Fields after the second are
+                        ' ignored.
+                        name = currentRow(0)
+                        number = currentRow(1)
+                        If name.Trim = "" Then
+                            valida_pula = True
+                        End If
 
-                    If number.Trim = "" Then
-                        valida_pula = True
-                    End If
+                        If number.Trim = "" Then
+                            valida_pula = True
+                        End If
 
-                    If valida_pula = False Then
-                        dao.contatoInserirAtualisar(number, name, "local")
-                        [imports] = [imports] + 1
+                        If valida_pula = False Then
+                            dao.contatoInserirAtualisar(number, name, "local")
+                            [imports] = [imports] + 1
 
-                    Else
-                        erros = erros + 1
-                    End If
+                        Else
+                            erros = erros + 1
+                        End If
 
-                End While
+                    End While
 
-                dao = Nothing
-                pnl_aviso_importacao.SendToBack()
-                pnl_aviso_importacao.Visible = False
-                Application.DoEvents()
+                    dao = Nothing
+                    pnl_aviso_importacao.SendToBack()
+                    pnl_aviso_importacao.Visible = False
+                    Application.DoEvents()
 
-                MsgBox("Importação concluida" & vbNewLine & "Importados: " & [imports] & " Erros: " & erros)
-                txt_importar_conatos_arquivo.Text = ""
-                tab_contatos.Left = -500
-                is_contatc_list = True
-                buscar_contatos("")
+                    MsgBox("Importação concluida" & vbNewLine & "Importados: " & [imports] & " Erros: " & erros)
+                    txt_importar_conatos_arquivo.Text = ""
+                    tab_contatos.Left = -500
+                    is_contatc_list = True
+                    buscar_contatos("")
+                End Using
             Catch ex As Exception
                 pnl_aviso_importacao.SendToBack()
                 pnl_aviso_importacao.Visible = False

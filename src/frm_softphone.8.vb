@@ -68,7 +68,7 @@ Partial Public Class frm_softphone
         is_contatc_list = True
     End Sub
 
-    Private Sub cmd_importar_callbox_importar_Click(sender As Object, e As EventArgs) Handles cmd_importar_callbox_importar.Click
+    Private Async Sub cmd_importar_callbox_importar_Click(sender As Object, e As EventArgs) Handles cmd_importar_callbox_importar.Click
         ' The same settings are saved as with the Save button, so an import also keeps the chosen
         ' address.
         My.Settings.importar_contatos_callbox = chk_importar_agenda_callbox.Checked
@@ -80,11 +80,11 @@ Partial Public Class frm_softphone
         Me.pnl_importacao_andamento.Top = 50
         Me.pnl_importacao_andamento.BringToFront()
         Me.pnl_importacao_andamento.Visible = True
+        Me.pnl_importacao_andamento.Refresh()
         mdl_contatos.carregaContatos()
         buscar_contatos("")
-        ' This runs on the UI thread, so the window stops responding for the full 5 seconds while
-        ' the progress panel is up.
-        System.Threading.Thread.Sleep(5000)
+        ' The progress panel stays up 5 seconds more while the window keeps responding.
+        Await Task.Delay(5000)
         Me.pnl_importacao_andamento.Top = 183
         Me.pnl_importacao_andamento.Visible = False
         Me.pnl_importacao_andamento.SendToBack()
@@ -333,7 +333,7 @@ Partial Public Class frm_softphone
     End Sub
 
     Private Sub txt_search_transferencia_TextChanged(sender As Object, e As EventArgs) Handles txt_search_transferencia.TextChanged
-        If txt_search_transferencia.Text.Length > 0 Then
+        If txt_search_transferencia.Text.Length > 0 And txt_search_transferencia.Text <> "Digite o nome ou numero" Then
             buscar_contatos_transferencia(txt_search_transferencia.Text)
         Else
             buscar_contatos_transferencia("")
@@ -360,8 +360,7 @@ Partial Public Class frm_softphone
 
     Private Sub txt_search_transferencia_LostFocus(sender As Object, e As EventArgs) Handles txt_search_transferencia.LostFocus
         If txt_search_transferencia.Text = "" Then
-            ' Setting the placeholder raises TextChanged, which runs a contact search using the
-            ' placeholder text itself.
+            ' Setting the placeholder raises TextChanged, which lists all contacts for it.
             txt_search_transferencia.Text = "Digite o nome ou numero"
         End If
 

@@ -168,7 +168,7 @@ Partial Public Class frm_softphone
                     End If
 
                 Catch ex As Exception
-
+                    writeExeption(ex)
                 End Try
 
             End If
@@ -188,7 +188,7 @@ Partial Public Class frm_softphone
                     End If
 
                 Catch ex As Exception
-
+                    writeExeption(ex)
                 End Try
 
             End If
@@ -210,7 +210,7 @@ Partial Public Class frm_softphone
 
 
                 Catch ex As Exception
-
+                    writeExeption(ex)
                 End Try
 
             End If
@@ -249,15 +249,15 @@ Partial Public Class frm_softphone
 
         End If
 
+        If ring_file IsNot Nothing Then ring_file.Dispose()
         ring_file = New WaveFileReader(ring_file_path)
     End Sub
 
     Private Function findSession(ByVal sessionId As Integer) As Integer
 
-        findSession = _CurrentlyLine
+        findSession = -1
         ' Only slots 1 and 2 are searched, so slot 0 of _CallSessions is never used by the loops
-        ' here. When no slot holds sessionId, the current line is returned, so a miss looks the
-        ' same as a match on _CurrentlyLine.
+        ' here. When no slot holds sessionId, -1 is returned.
         For i = 1 To 2
             If _CallSessions(i).getSessionId() = sessionId Then
                 findSession = i

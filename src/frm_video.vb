@@ -107,7 +107,7 @@ Public Class frm_video
         panel_size()
 
         pnl_action.Top = remoteVideoPanel.Height - pnl_action.Height
-        pnl_action.Left = ((Me.Width / 2) - (pnl_action.Width / 2))
+        pnl_action.Left = ((remoteVideoPanel.Width / 2) - (pnl_action.Width / 2))
 
         localVideoPanel.Top = remoteVideoPanel.Height - localVideoPanel.Height
         localVideoPanel.Left = remoteVideoPanel.Width - localVideoPanel.Width

@@ -59,7 +59,7 @@ Module mdl_commons
         url &= "&push_callbox=" & push_sip_server
         url &= "&push_ramal=" & push_sip_user
         url &= "&push_os=" & push_os
-        url &= "&push_token=" & push_token
+        url &= "&push_token=" & Uri.EscapeDataString(push_token)
 
         Dim full_url As String = "https://push.pbx-service.example/windows/registra_ramal" & url
         Console.WriteLine("update push: " & full_url)
@@ -86,7 +86,7 @@ Module mdl_commons
 
     Public Function autentica_usuario(login As String, senha As String) As String
 
-        Dim comando As String = "comando=AutenticaUsuario&Login=" & login & "&Senha=" & senha & "&Retorno=1"
+        Dim comando As String = "comando=AutenticaUsuario&Login=" & Uri.EscapeDataString(login) & "&Senha=" & Uri.EscapeDataString(senha) & "&Retorno=1"
         Dim count As Integer = 0
         Dim result As String = ""
         Do While count < 20
@@ -528,7 +528,8 @@ Module mdl_commons
             End If
             Return appDataFolder
         Catch ex As Exception
-            writeExeption(ex)
+            ' writeExeption asks for this folder, so the failure only goes to the event log.
+            WindowsAPI.WriteEvent(ex.Message, EventLogEntryType.Error)
         End Try
         Return ""
     End Function
@@ -1098,6 +1099,10 @@ Module mdl_commons
 
         If habilita_desabilita_dnd = "false" Then
             mod_systray.mnudnd.Enabled = False
+        End If
+
+        If habilita_transfer = "false" Then
+            frm_softphone.btn_Transfer.Enabled = False
         End If
 
     End Sub

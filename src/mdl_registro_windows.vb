@@ -20,9 +20,9 @@ Module mdl_registro_windows
             End Try
         Else
             Try
-                Dim winLogon As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
-                winLogon.DeleteValue(Trim(Application.ProductName))
-                winLogon.Close()
+                Using winLogon As RegistryKey = Registry.CurrentUser.OpenSubKey("SOFTWARE\Microsoft\Windows\CurrentVersion\Run", True)
+                    winLogon.DeleteValue(Trim(Application.ProductName))
+                End Using
                 Return True
             Catch ex As Exception
                 Return False
@@ -45,7 +45,9 @@ Module mdl_registro_windows
         Dim testeExiste As RegistryKey = Registry.CurrentUser.OpenSubKey(base_url, True)
         If testeExiste Is Nothing Then
             ' Creating the key first lets the writable OpenSubKey below find it.
-            Registry.CurrentUser.CreateSubKey(base_url)
+            Registry.CurrentUser.CreateSubKey(base_url).Close()
+        Else
+            testeExiste.Close()
         End If
 
 
@@ -63,7 +65,7 @@ Module mdl_registro_windows
 
             Dim reg_command As RegistryKey = registro.CreateSubKey("shell\open\command")
             ' Windows substitutes %1 with the full link that was opened.
-            reg_command.SetValue("", """" & Application.ExecutablePath & """" & """" & " %1" & """")
+            reg_command.SetValue("", """" & Application.ExecutablePath & """ ""%1""")
             reg_command.Close()
             registro.Close()
             Return True

@@ -16,7 +16,7 @@ Module mdl_requisitos
             Return "4.7.1 ou superior"
         ElseIf relesaseKey >= 460798 Then
             Return "4.7 or ou superior"
-        ElseIf relesaseKey >= 394802 Then
+        ElseIf relesaseKey >= 394254 Then
             Return "4.6.1 or ou superior"
         ElseIf relesaseKey >= 393295 Then
             Return "4.6 ou superior"

@@ -49,7 +49,7 @@ Public Class ucCallHistory
             frm_softphone.softphone_chamar_contato(telefone)
 
         Catch ex As Exception
-
+            writeExeption(ex)
         End Try
 
     End Sub

@@ -40,6 +40,25 @@ Public Class ContatosPbxTests
     End Sub
 
     <Fact>
+    Public Sub ImportButtonShowsItsProgressWhileTheWindowKeepsResponding()
+        Using pbx As New Pbx("--user", "1001:senha", "--contact", """Ana Souza;5530003""")
+            Dim f = StartMainWindow()
+            Try
+                f.txt_url_callbox_agenda.Text = "127.0.0.1:" & pbx.HttpPort
+                Dim inicio = DateTime.Now
+                Clique(f.cmd_importar_callbox_importar)
+
+                Assert.True(DateTime.Now - inicio < TimeSpan.FromSeconds(3), "the window stopped responding")
+                Assert.True(f.pnl_importacao_andamento.Visible)
+                Assert.Contains("Ana Souza|5530003|callbox", Contatos())
+                Assert.True(WaitFor(Function() Not f.pnl_importacao_andamento.Visible, 8))
+            Finally
+                CloseMainWindow()
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub UnreachableDirectoryLeavesTheContactsAsTheyWere()
         SOFTPHONE.My.Settings.url_callbox_agenda = "127.0.0.1:" & FreePort()
 

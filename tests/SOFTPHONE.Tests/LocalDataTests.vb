@@ -25,8 +25,11 @@ Public Class LocalDataTests
 
         f.txt_search.Text = "Pra"
         Assert.Equal({"Abel Prado|5510002", "Zelia Prado|5510001"}, Cartoes())
+        Dim anteriores = f.pnl_contact_list.Controls.Cast(Of Control)().ToArray()
         f.txt_search.Text = "510001"
         Assert.Equal({"Zelia Prado|5510001"}, Cartoes())
+        ' The cards of the earlier search are disposed, their window handles freed.
+        Assert.All(anteriores, Sub(c) Assert.True(c.IsDisposed))
     End Sub
 
     <Fact>

@@ -54,13 +54,13 @@ Public Class PbxServiceTests
 
     <Fact>
     Public Sub AdminLoginOpensTheSettings()
-        Iniciar("--http-port", "80", "--admin", "admin:segredo")
+        Iniciar("--http-port", "80", "--admin", "admin:seg&redo")
         SOFTPHONE.My.Settings.require_cbx_admin = True
 
         mod_systray.mnuConfig.PerformClick()
         Assert.False(Telas.frm_basic_settings.Visible)
         Telas.frm_autentica_usuario.txt_login.Text = "admin"
-        Telas.frm_autentica_usuario.txt_senha.Text = "segredo"
+        Telas.frm_autentica_usuario.txt_senha.Text = "seg&redo"
         Telas.frm_autentica_usuario.txtSalvar.PerformClick()
 
         Assert.True(pbx.WaitLine("HTTP 200 0@Ok"))

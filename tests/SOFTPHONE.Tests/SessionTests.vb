@@ -35,6 +35,9 @@ Public Class SessionTests
         Clique(f.img_novo_chamar)
         Assert.True(pbx.WaitLine("INVITE 5552000"))
         Assert.Equal("UP", Estado(1))
+        ' A late callback for a session on neither line leaves the current call alone.
+        f.onInviteClosed(0, 0, f._CallSessions(1).getSessionId() + 1000)
+        Assert.Equal("UP", Estado(1))
 
         Clique(f.btn_chamando_desligar)
 

@@ -53,6 +53,17 @@ Public Class SipCallTests
     End Sub
 
     <Fact>
+    Public Sub ServerNameThatDoesNotResolveIsRefusedWithAMessage()
+        With SOFTPHONE.My.Settings
+            .sip_server = "pbx.invalid"
+            .sip_username = "1001"
+            .sip_password = "senha"
+        End With
+        Assert.Equal("Erro ao configurar usuario.", FecharMsgBox(Sub() f = StartMainWindow()))
+        Assert.False(f._SIPInited)
+    End Sub
+
+    <Fact>
     Public Sub OutgoingCallAnsweredAndHungUpHere()
         EmChamada("5511999990001")
         Clique(f.btn_em_chamada_desligar)

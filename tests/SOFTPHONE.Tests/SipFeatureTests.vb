@@ -99,6 +99,25 @@ Public Class SipFeatureTests
     End Sub
 
     <Fact>
+    Public Sub HangingUpOneOfTwoLinesFromTheDtmfPadShowsTheOtherCall()
+        Using pbx As New Pbx("--user", "1001:senha")
+            Dim f = Registra(pbx)
+            LigaAtendida(f, pbx, "2002")
+            Clique(f.btn_NewCall)
+            LigaAtendida(f, pbx, "2003")
+            Clique(f.btn_Keyboard)
+            Dim de = pbx.Lines.Count
+
+            Clique(f.btn_desligar_dtmf)
+
+            Assert.True(pbx.WaitLine("BYE 1001", 10, de))
+            Assert.Equal(1, f.conta_linhas_em_uso())
+            Assert.Equal(0, f.pnl_em_chamada.Left)
+            Assert.Equal(-500, f.pnl_dtmf.Left)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub ReferFromThePbxMovesTheLineToACallToTheNewNumber()
         Using pbx As New Pbx("--user", "1001:senha")
             Dim f = Registra(pbx)

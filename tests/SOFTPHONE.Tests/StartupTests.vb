@@ -19,6 +19,27 @@ Public Class StartupTests
         Assert.Equal(f.APP_NAME, f.Text)
     End Sub
 
+    <Fact>
+    Public Sub ExceptionWhoseLogFolderCannotBeMadeIsLeftOutOfTheLog()
+        Dim pasta = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "softphone", "exeptions")
+        Dim guardada = pasta & ".antes"
+        Directory.CreateDirectory(Path.GetDirectoryName(pasta))
+        If Directory.Exists(pasta) Then Directory.Move(pasta, guardada)
+        ' A file where the folder should be.
+        File.WriteAllText(pasta, "")
+        Try
+            Try
+                Throw New Exception("teste")
+            Catch ex As Exception
+                writeExeption(ex)
+            End Try
+            Assert.Equal("", getExeceptionLogFolder())
+        Finally
+            File.Delete(pasta)
+            If Directory.Exists(guardada) Then Directory.Move(guardada, pasta)
+        End Try
+    End Sub
+
     ' Every form and control whose designer reads the resource file is built and shown.
     <Fact>
     Public Sub EachResourceBackedFormOpens()

@@ -148,6 +148,12 @@ Public Class TrayAndSettingsTests
             s.chk_audiocodec_g729.Checked = False
             s.txt_cti_url_receber.Text = "http://127.0.0.1/cti?n=[numero]"
             Dim de = pbx.Lines.Count
+            Dim porta = s.txt_sip_port.Text
+            s.txt_sip_port.Text = ""
+            Assert.Equal("A porta deve ser informada em números", FecharMsgBox(Sub() s.cmdSaveSettings.PerformClick()))
+            Assert.True(s.Visible)
+            Assert.True(SOFTPHONE.My.Settings.audiocodec_g729)
+            s.txt_sip_port.Text = porta
 
             s.cmdSaveSettings.PerformClick()
 
@@ -226,8 +232,7 @@ Public Class TrayAndSettingsTests
                 Assert.Equal("URL:" & tipo.ToLower(), k.GetValue(""))
                 Assert.Equal("", k.GetValue("URL Protocol"))
                 Dim comando = CStr(k.OpenSubKey("shell\open\command").GetValue(""))
-                Assert.StartsWith("""" & Application.ExecutablePath & """", comando)
-                Assert.Contains("%1", comando)
+                Assert.Equal("""" & Application.ExecutablePath & """ ""%1""", comando)
             End Using
         Next
         ' Mono's registry has no ...\CurrentVersion\Run key.
