@@ -1,4 +1,4 @@
-' Issue 3: registration and calls through the main window, the SIP stack of stubs/PortSIP and the PBX stand-in.
+' Registration and calls through the main window, the SIP stack of stubs/PortSIP and the PBX stand-in.
 Public Class SipCallTests
     Inherits MainWindowTest
 

@@ -1,7 +1,7 @@
 Imports System.Reflection
 
-' Jobs 2 (redial, paste), 4 (caller gives up), 27 (reset code) and 35 (call a contact) through the main window.
-Public Class RemainingJobsTests
+' Redial and paste, the missed call, the reset dial code and calling a contact, through the main window.
+Public Class DialingAndMissedCallTests
     Inherits MainWindowTest
 
     ' Enter as the window system hands it to the control with the focus (WM_CHAR); the form previews it.
