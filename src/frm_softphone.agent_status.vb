@@ -6,9 +6,6 @@ Imports System.Data.SQLite
 
 
 Partial Public Class frm_softphone
-    Inherits System.Windows.Forms.Form
-    Implements SIPCallbackEvents
-
 
     ''' <summary>
     ''' Agent states with fixed numeric values; renumbering changes each integer's meaning.

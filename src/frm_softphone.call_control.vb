@@ -10,10 +10,6 @@ Imports System.Windows.Forms.VisualStyles.VisualStyleElement.ToolBar
 Imports Newtonsoft.Json.Linq
 
 Partial Public Class frm_softphone
-    Inherits System.Windows.Forms.Form
-    Implements SIPCallbackEvents
-
-
 
     Public Sub softphone_mute(ByVal auto As Boolean, ByVal mute As Boolean)
 

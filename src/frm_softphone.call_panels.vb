@@ -2,7 +2,6 @@ Imports System.ComponentModel
 Imports System.Threading
 Imports System.Text
 Partial Public Class frm_softphone
-    Inherits System.Windows.Forms.Form
 
     ''' <summary>
     ''' Sends one keypad tone on the current line and echoes it. The echo goes to the transfer box

@@ -1,5 +1,4 @@
 Partial Class frm_softphone
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents img_add_contato As System.Windows.Forms.PictureBox
     Friend WithEvents txt_search As System.Windows.Forms.TextBox

@@ -1,5 +1,4 @@
 Partial Class frm_softphone
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents lbl_display As System.Windows.Forms.Label
     Friend WithEvents ComboBoxLines As System.Windows.Forms.ComboBox

@@ -1,6 +1,4 @@
 Partial Public Class frm_softphone
-    Inherits System.Windows.Forms.Form
-    Implements PortSIP.SIPCallbackEvents
 
     ''' <summary>
     ''' Declared WithEvents so that Handles clauses can bind event handlers to these fields.

@@ -1,5 +1,4 @@
 Partial Class frm_softphone
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents pnl_em_chamada As System.Windows.Forms.Panel
     Friend WithEvents btn_em_chamada_desligar As System.Windows.Forms.PictureBox

@@ -5,9 +5,6 @@ Imports SOFTPHONE.PortSIP
 Imports System.Threading
 
 Partial Public Class frm_softphone
-    Inherits System.Windows.Forms.Form
-
-    Implements SIPCallbackEvents
 
     Friend WithEvents callerId As System.Windows.Forms.DataGridViewTextBoxColumn
 

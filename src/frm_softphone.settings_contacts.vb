@@ -2,7 +2,6 @@ Imports SOFTPHONE.PortSIP
 Imports System.IO
 
 Partial Public Class frm_softphone
-    Inherits System.Windows.Forms.Form
 
     'Audio Devices
     Public Sub update_panel_audio_devices()

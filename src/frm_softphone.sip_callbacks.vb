@@ -1,8 +1,6 @@
 Imports System.Text
 Imports SOFTPHONE.PortSIP
 Partial Public Class frm_softphone
-    Inherits System.Windows.Forms.Form
-    Implements PortSIP.SIPCallbackEvents
 
     ''' <summary>
     ''' SDK callback for a call that has ended on either line. It returns 0 even when the session is

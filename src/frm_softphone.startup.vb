@@ -1,7 +1,4 @@
 Partial Public Class frm_softphone
-    Inherits System.Windows.Forms.Form
-
-    Implements PortSIP.SIPCallbackEvents
 
 #Region "atributes"
 

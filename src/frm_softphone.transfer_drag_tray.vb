@@ -3,8 +3,6 @@ Imports System.Runtime.InteropServices
 Imports System.Diagnostics
 Imports SOFTPHONE.PortSIP
 Partial Public Class frm_softphone
-    Inherits System.Windows.Forms.Form
-    Implements SOFTPHONE.PortSIP.SIPCallbackEvents
 
     Friend WithEvents txt_search_history As TextBox
     Friend WithEvents lbl_acao_transferir_busca As Label

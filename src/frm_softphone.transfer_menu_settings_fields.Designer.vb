@@ -1,5 +1,4 @@
 Partial Class frm_softphone
-    Inherits System.Windows.Forms.Form
 
     Friend WithEvents bt_Ocultar As System.Windows.Forms.Button
     Friend WithEvents pnl_transferir As Panel

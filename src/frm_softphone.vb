@@ -1,21 +1,14 @@
 Imports System.Security.Permissions
 Imports System.Text
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement.Header
-Imports SOFTPHONE.Softphone.SIP.Core
-Imports SOFTPHONE.Toolbar
 Imports System.Threading
 Imports SOFTPHONE.PortSIP
-Imports SOFTPHONE.TopMenu
 Imports NAudio.Wave
 Imports System.IO.File
 Imports Newtonsoft.Json
 Imports System.Data.Common
 
 Partial Public Class frm_softphone
-
-
-    Inherits Form
-    Implements PortSIP.SIPCallbackEvents
 
     ''' <summary>
     ''' An upper bound of 2 gives three slots, 0 to 2. The line loops use only 1 and 2.

@@ -1,6 +1,5 @@
 Imports System.ComponentModel
 Imports SOFTPHONE.PortSIP
-Imports SOFTPHONE.GeneralFunctions
 Imports System.Threading
 Imports System.Runtime.InteropServices
 Imports Newtonsoft.Json
@@ -11,7 +10,7 @@ Imports NAudio.Wave
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Public Class frm_softphone
     Inherits System.Windows.Forms.Form
-    Implements PortSip.SIPCallbackEvents
+    Implements PortSIP.SIPCallbackEvents
 
 
 #Region "SESSION VARIABLES"
