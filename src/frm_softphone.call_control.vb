@@ -32,7 +32,7 @@ Partial Public Class frm_softphone
         add_debug_log("MUTE : " & mute.ToString, 1)
 
         APP_MUTE_MIC = mute
-        For linha As Integer = 1 To 2
+        For linha As Integer = LINE_BASE To MAX_LINES
             Dim this_session_state As String = CStr(_CallSessions(linha).wn_get_session_state())
             ' Only lines that are ringing, up or on hold get the new scaling. Lines with no
             ' session are left alone, and a new outgoing call sets 100 itself.
@@ -583,7 +583,7 @@ Partial Public Class frm_softphone
         Dim canais As Integer = 0
         ' A line counts as open when its field 11 or 12 holds True, or its field 19 holds
         ' SELECTED.
-        For linha As Integer = 1 To 2
+        For linha As Integer = LINE_BASE To MAX_LINES
             Dim em_uso = _CallSessions(linha).wn_get_session()
             If em_uso(11) = "True" Or
             em_uso(12) = True Or
@@ -600,7 +600,7 @@ Partial Public Class frm_softphone
         Dim canais As Integer = 0
         ' Only field 11 holding "True" counts here, so a selected line or one that only has field
         ' 12 set is not counted.
-        For linha As Integer = 1 To 2
+        For linha As Integer = LINE_BASE To MAX_LINES
             Dim em_uso = _CallSessions(linha).wn_get_session()
             If em_uso(11) = "True" Then
                 canais += 1
@@ -806,7 +806,7 @@ Partial Public Class frm_softphone
         Dim y As Integer = 0
         Dim qualidate1 As Integer = 10
         Dim qualidate2 As Integer = 10
-        For linha As Integer = 1 To 2
+        For linha As Integer = LINE_BASE To MAX_LINES
             Dim em_uso() As String = _CallSessions(linha).wn_get_session()
             Dim _this_session_state As String
             _this_session_state = CStr(_CallSessions(linha).wn_get_session_state())

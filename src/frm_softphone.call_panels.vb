@@ -422,7 +422,7 @@ Partial Public Class frm_softphone
     Function conta_linhas_em_uso() As Integer
 
         Dim total As Integer = 0
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
             Dim session_state As String = _CallSessions(i).wn_get_session_state()
 
             If session_state = "INCOMMING" Or session_state = "UP" Or session_state = "HOLD" Then
@@ -439,7 +439,7 @@ Partial Public Class frm_softphone
 
         Dim total As Integer = 0
 
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
 
             Dim session_state As String = _CallSessions(i).wn_get_session_state()
 
@@ -458,7 +458,7 @@ Partial Public Class frm_softphone
 
         Dim total As Integer = 0
 
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
 
 
 
@@ -478,7 +478,7 @@ Partial Public Class frm_softphone
 
         Dim total As Integer = 0
 
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
 
             Dim session_state As String = _CallSessions(i).wn_get_session_state()
 
@@ -729,7 +729,7 @@ Partial Public Class frm_softphone
     ''' </summary>
     Function pega_primeira_linha_ocupada()
 
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
 
             Dim ret As String() = _CallSessions(i).wn_get_session()
             Dim session_state As String = _CallSessions(i).wn_get_session_state()
@@ -796,7 +796,7 @@ Partial Public Class frm_softphone
     ''' </summary>
     Function pega_primeira_linha_tocando()
 
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
 
             Dim ret As String() = _CallSessions(i).wn_get_session()
             Dim session_state As String = _CallSessions(i).wn_get_session_state()
@@ -817,7 +817,7 @@ Partial Public Class frm_softphone
     ''' </summary>
     Function pega_primeira_linha_espera()
 
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
 
             Dim ret As String() = _CallSessions(i).wn_get_session()
             Dim session_state As String = _CallSessions(i).wn_get_session_state()

@@ -629,9 +629,9 @@ Partial Public Class frm_softphone
             mdl_commons.add_sip_log(log_str, 0)
             CALL_CONFERENCE = True
 
-            Dim session_index As Integer = 1
+            Dim session_index As Integer = LINE_BASE
 
-            While session_index <= 2
+            While session_index <= MAX_LINES
                 Try
 
                     ' Waits 100 ms before each line is checked, and this wait also happens for
@@ -676,9 +676,9 @@ Partial Public Class frm_softphone
         Try
 
 
-            Dim session_index As Integer = 1
+            Dim session_index As Integer = LINE_BASE
 
-            While session_index <= 2
+            While session_index <= MAX_LINES
                 Try
                     If _CallSessions(session_index).getSessionState() Then
 
@@ -713,7 +713,7 @@ Partial Public Class frm_softphone
 
     Public Sub select_ative_channel()
 
-        Dim session_index As Integer = 1
+        Dim session_index As Integer = LINE_BASE
         ' With a bound of 1, only session 1 is checked. It is selected when it has a call on hold,
         ' passing its index minus one.
         While session_index <= 1

@@ -110,7 +110,7 @@ Partial Public Class frm_softphone
         'Lidar com a falha de refer retornando para onde estava
         If _CallSessions(sessionIdx).isReferCall() Then
             Dim callIdx As Integer = -1
-            For i As Integer = 1 To 2
+            For i As Integer = LINE_BASE To MAX_LINES
                 If _CallSessions(i).getSessionId() = _CallSessions(sessionIdx).getOriginCallSessionId() Then
                     callIdx = i
                     Exit For
@@ -168,7 +168,7 @@ Partial Public Class frm_softphone
         End If
         freeSession = -1
 
-        For i As Integer = 1 To 2
+        For i As Integer = LINE_BASE To MAX_LINES
 
             If Not _CallSessions(i).getSessionState() AndAlso
                (Not _CallSessions(i).getRecvCallState()) AndAlso
@@ -198,7 +198,7 @@ Partial Public Class frm_softphone
 
         Dim bhas_active_call As Boolean = False
         Dim k As Integer = 0
-        For k = 1 To 2
+        For k = LINE_BASE To MAX_LINES
             If _CallSessions(k).getSessionState() Then
                 bhas_active_call = True
                 Exit For
@@ -805,7 +805,7 @@ Partial Public Class frm_softphone
         Dim free As Integer
         free = -1
 
-        For i As Integer = 1 To 2
+        For i As Integer = LINE_BASE To MAX_LINES
 
             If Not _CallSessions(i).getSessionState() AndAlso
             (Not _CallSessions(i).getRecvCallState()) AndAlso
@@ -823,7 +823,7 @@ Partial Public Class frm_softphone
         sessions_in_use = conta_linhas_em_uso()
         If sessions_in_use = 0 Then Return
 
-        For i As Integer = 1 To 2
+        For i As Integer = LINE_BASE To MAX_LINES
             call_session = _CallSessions(i).wn_get_session
             session_state = _CallSessions(i).wn_get_session_state()
             Select Case session_state

@@ -53,7 +53,7 @@ Partial Public Class frm_softphone
         Dim result As Integer = _sdkLib.initialize(TRANSPORT_TYPE, "0.0.0.0", PORT,
             PortSIP.PORTSIP_LOG_LEVEL.PORTSIP_LOG_NONE,
             log_path,
-            2, user_agent,
+            MAX_LINES, user_agent,
             0, 0, "\", "", False)
 
 
@@ -388,7 +388,7 @@ Partial Public Class frm_softphone
         retorno = registraComandoLocal("SIP", "sip")
 
         'set up call sessions
-        For i As Integer = 1 To 2
+        For i As Integer = LINE_BASE To MAX_LINES
             _CallSessions(i) = New PortSIP.Session
             _CallSessions(i).reset()
 

@@ -13,7 +13,7 @@ Partial Public Class frm_softphone
     ''' <summary>
     ''' An upper bound of 2 gives three slots, 0 to 2. The line loops use only 1 and 2.
     ''' </summary>
-    Friend _CallSessions(2) As PortSIP.Session
+    Friend _CallSessions(MAX_LINES) As PortSIP.Session
 
 
     Dim SESSION_COUNTER As Double = 0
@@ -125,7 +125,7 @@ Partial Public Class frm_softphone
 
     Public redial_history As String = ""
 
-    Public status_agente As Integer = 0
+    Public status_agente As Integer = ag_status.OFFLINE
     Public last_update_status_agente As DateTime = DateTime.Now
 
     Public motivo_pausa As String = ""
@@ -251,7 +251,7 @@ Partial Public Class frm_softphone
         findSession = -1
         ' Only slots 1 and 2 are searched, so slot 0 of _CallSessions is never used by the loops
         ' here. When no slot holds sessionId, -1 is returned.
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
             If _CallSessions(i).getSessionId() = sessionId Then
                 findSession = i
                 Exit For
@@ -383,7 +383,7 @@ Partial Public Class frm_softphone
 
         ' Ringing incoming calls are rejected with 486 Busy Here, and established ones are hung
         ' up. Each slot is reset either way, before unregistering.
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
             If _CallSessions(i).getRecvCallState() = True Then
                 _sdkLib.rejectCall(_CallSessions(i).getSessionId(), 486)
             ElseIf _CallSessions(i).getSessionState() = True Then
@@ -670,7 +670,7 @@ Partial Public Class frm_softphone
             Return False
         End If
 
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
             If _CallSessions(i).getRecvCallState() = True Then
                 _sdkLib.rejectCall(_CallSessions(i).getSessionId(), 486)
             ElseIf _CallSessions(i).getSessionState() = True Then
@@ -710,7 +710,7 @@ Partial Public Class frm_softphone
             Exit Sub
         End If
 
-        For i = 1 To 2
+        For i = LINE_BASE To MAX_LINES
             If _CallSessions(i).getRecvCallState() = True Then
                 _sdkLib.rejectCall(_CallSessions(i).getSessionId(), 486)
             ElseIf _CallSessions(i).getSessionState() = True Then
