@@ -6,9 +6,9 @@ Public Class frm_email_setting
     ''' </summary>
     Protected Overrides ReadOnly Property CreateParams As CreateParams
         Get
-            Dim UD As CreateParams = MyBase.CreateParams
-            UD.ClassStyle = UD.ClassStyle Or 131072
-            Return UD
+            Dim cp As CreateParams = MyBase.CreateParams
+            cp.ClassStyle = cp.ClassStyle Or 131072
+            Return cp
         End Get
     End Property
 

@@ -178,12 +178,12 @@ Partial Public Class frm_softphone
             InitDefaultAudioCodecs()
         End If
 
-        Dim source_VideoCall As Boolean = True
+        Dim send_sdp As Boolean = True
         If My.Settings.disable_dsp Then
-            source_VideoCall = False
+            send_sdp = False
         End If
 
-        Dim sessionId As Integer = _sdkLib.call(numero_tmp, source_VideoCall, video_chamada)
+        Dim sessionId As Integer = _sdkLib.call(numero_tmp, send_sdp, video_chamada)
         ' A session id of 0 or less counts as failure. The line's session state is set only on
         ' success.
         If sessionId <= 0 Then
@@ -425,15 +425,14 @@ Partial Public Class frm_softphone
 
     End Function
 
-    Public Sub softphone_nova_chamda(numero As String, nome As String, session_id As Integer)
+    Public Sub softphone_nova_chamda(numero As String, nome As String, linha As Integer)
 
         numero = clean_caller_id(numero, "")
         Dim contact_name As String = pega_nome_agenda(numero)
         If contact_name = numero Then
             lbl_atender_nome.Text = numero
         Else
-            ' session_id is used directly as the index into _CallSessions.
-            _CallSessions(session_id).wn_set_sessionCallerIdName(contact_name)
+            _CallSessions(linha).wn_set_sessionCallerIdName(contact_name)
             lbl_atender_nome.Text = contact_name
         End If
 
@@ -539,13 +538,13 @@ Partial Public Class frm_softphone
 
         Try
 
-            Dim sessionId As Integer
+            Dim linha As Integer
             ' The first ringing line is rejected, which is not always the current one. Adding 1
             ' turns its zero-based line index into the _CallSessions index.
-            sessionId = 1 + (pega_primeira_linha_tocando())
-            _sdkLib.rejectCall(_CallSessions(sessionId).getSessionId(), 486)
+            linha = 1 + (pega_primeira_linha_tocando())
+            _sdkLib.rejectCall(_CallSessions(linha).getSessionId(), 486)
 
-            Dim arr_call_session() As String = _CallSessions(sessionId).wn_get_session
+            Dim arr_call_session() As String = _CallSessions(linha).wn_get_session
             Dim call_display As String = clean_caller_id(arr_call_session(1), arr_call_session(2))
             Dim caller_id As String
 
@@ -557,7 +556,7 @@ Partial Public Class frm_softphone
             add_call_history("PERDIDA", call_display, caller_id)
 
 
-            _CallSessions(sessionId).reset()
+            _CallSessions(linha).reset()
             lbl_display.Text = ""
 
         Catch ex As Exception
@@ -664,12 +663,12 @@ Partial Public Class frm_softphone
             FORCE_UNHOLD = False
         End If
 
-        Dim livres As Integer = conta_linhas_em_uso()
+        Dim linhas_em_uso As Integer = conta_linhas_em_uso()
 
         ' When no line is in use while the conference flag is set, the conference is ended here.
         ' The unhold is deferred by setting FORCE_UNHOLD, so softphone_espera runs on the next
         ' tick.
-        If livres < 1 And CALL_CONFERENCE = True Then
+        If linhas_em_uso < 1 And CALL_CONFERENCE = True Then
             finaliza_conferencia()
             select_ative_channel()
             Thread.Sleep(500)
@@ -681,10 +680,10 @@ Partial Public Class frm_softphone
         ' the loop below.
         If Me.Width > 400 Then
 
-            lbl_test_call_conference.Rows.Clear()
+            dgv_test_call_conference.Rows.Clear()
 
         End If
-        Select Case livres
+        Select Case linhas_em_uso
             Case 0
 
                 If CALL_CONFERENCE Then
@@ -849,7 +848,7 @@ Partial Public Class frm_softphone
 
             End Select
 
-            If livres > 0 Then
+            If linhas_em_uso > 0 Then
                 If qualidate1 < 6 Or qualidate2 < 6 Then
                     lbl_qualidade_chamada.Visible = True
                 Else
@@ -861,19 +860,19 @@ Partial Public Class frm_softphone
 
             ' With one line in use only the current line writes the single display. With two in
             ' use each line writes its own name and time labels.
-            Select Case livres
+            Select Case linhas_em_uso
                 Case 1
                     If linha = _CurrentlyLine Then
-                        update_display_status(em_uso, livres, linha, _this_session_state)
+                        update_display_status(em_uso, linhas_em_uso, linha, _this_session_state)
                     End If
                 Case 2
 
-                    update_display_status(em_uso, livres, linha, _this_session_state)
+                    update_display_status(em_uso, linhas_em_uso, linha, _this_session_state)
 
             End Select
 
             If Me.Width > 400 Then
-                lbl_test_call_conference.Rows.Add(em_uso)
+                dgv_test_call_conference.Rows.Add(em_uso)
             End If
 
 

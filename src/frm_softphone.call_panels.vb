@@ -233,10 +233,10 @@ Partial Public Class frm_softphone
 
             Dim audio_file_format As PortSIP.AUDIO_RECORDING_FILEFORMAT = PortSIP.AUDIO_RECORDING_FILEFORMAT.FILEFORMAT_WAVE
 
-            Dim wSessionId As Integer = _sdkLib.startRecord(_CallSessions(_CurrentlyLine).getSessionId(), recording_path, call_record_filename, True, audio_file_format, PortSIP.RECORD_MODE.RECORD_BOTH, PortSIP.VIDEOCODEC_TYPE.VIDEO_CODEC_H264, PortSIP.RECORD_MODE.RECORD_RECV)
+            Dim record_result As Integer = _sdkLib.startRecord(_CallSessions(_CurrentlyLine).getSessionId(), recording_path, call_record_filename, True, audio_file_format, PortSIP.RECORD_MODE.RECORD_BOTH, PortSIP.VIDEOCODEC_TYPE.VIDEO_CODEC_H264, PortSIP.RECORD_MODE.RECORD_RECV)
 
             ' Zero means the SDK started recording. Any other value is only logged.
-            If wSessionId <> 0 Then
+            If record_result <> 0 Then
 
                 add_sip_log("Erro ao iniciar gravação", 3)
 

@@ -11,11 +11,7 @@ Partial Public Class frm_softphone
     Friend WithEvents callStart As DataGridViewTextBoxColumn
     Friend WithEvents callDST As DataGridViewTextBoxColumn
     Friend WithEvents callerIdName As DataGridViewTextBoxColumn
-    ''' <summary>
-    ''' Despite its lbl_ prefix, this field is a DataGridView, not a Label. Code that uses it must
-    ''' use the grid's members, such as rows and columns, not a Label's Text.
-    ''' </summary>
-    Friend WithEvents lbl_test_call_conference As DataGridView
+    Friend WithEvents dgv_test_call_conference As DataGridView
     Friend WithEvents pnl_call_history As FlowLayoutPanel
     Friend WithEvents Call_history2 As call_history
     Friend WithEvents img_menu_idle_history As Button

@@ -71,12 +71,12 @@ Partial Public Class frm_softphone
             End If
 
             If multi_tenancy Then
-                Dim hashtag As Integer = str.IndexOf(multi_tenancy_account_separator)
+                Dim separator_pos As Integer = str.IndexOf(multi_tenancy_account_separator)
 
-                If hashtag > 0 Then
+                If separator_pos > 0 Then
                     ' This skips exactly one character after the match, so the separator is taken
                     ' to be one character long.
-                    str = str.Substring(hashtag + 1)
+                    str = str.Substring(separator_pos + 1)
                 End If
             End If
 

@@ -94,10 +94,10 @@ Partial Class frm_softphone
         Me.txt_keep_focus = Put(New TextBox(), Me, 310, 10, 100, 20)
         Me.ComboBoxLines = Put(New ComboBox With {.DropDownStyle = ComboBoxStyle.DropDownList}, Me, 310, 40, 100, 21)
         Me.txt_log = Put(New TextBox With {.Multiline = True}, Me, 310, 70, 200, 100)
-        Me.lbl_test_call_conference = Put(New DataGridView With {.AllowUserToAddRows = False, .ReadOnly = True}, Me, 310, 180, 400, 150)
+        Me.dgv_test_call_conference = Put(New DataGridView With {.AllowUserToAddRows = False, .ReadOnly = True}, Me, 310, 180, 400, 150)
         For Each coluna As String In ("Linha callerId callerIdName callDST callStart callWay Count vCodec ACodec sessionId HoldState " &
                                       "State recvState OSId isRefer dmID oDmId cbx_uid cbx_ura session_state conference").Split(" "c)
-            Me.lbl_test_call_conference.Columns.Add(coluna, coluna)
+            Me.dgv_test_call_conference.Columns.Add(coluna, coluna)
         Next
         '
         'history screen
@@ -178,7 +178,7 @@ Partial Class frm_softphone
         Me.chk_startup_with_windows = Put(New CheckBox(), pnl_config, 10, 282, 280, 22, "Iniciar com o Windows")
         Me.cmd_ok = Put(New Button(), pnl_config, 10, 315, 88, 30, "Salvar")
         Me.cmd_config_audio = Put(New Button(), pnl_config, 106, 315, 88, 30, "Áudio")
-        Me.pnl_config_avancado = Put(New Button(), pnl_config, 202, 315, 88, 30, "Avançado")
+        Me.cmd_config_avancado = Put(New Button(), pnl_config, 202, 315, 88, 30, "Avançado")
         Me.lbl_versao = Put(New Label With {.ForeColor = Color.Gray}, pnl_config, 10, 400, 280, 18)
         '
         'call screens: whole-window overlays, parked at Left = -500, last so they start buried

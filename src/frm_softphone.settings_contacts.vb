@@ -297,7 +297,7 @@ Partial Public Class frm_softphone
         mostrar_abas("configuracoes")
     End Sub
 
-    Private Sub pnl_config_avancado_Click(ByVal sender As Object, ByVal e As EventArgs) Handles pnl_config_avancado.Click
+    Private Sub pnl_config_avancado_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_config_avancado.Click
         ' Advanced settings open directly unless the admin flag is set, in which case the
         ' authentication form opens first.
         If My.Settings.require_cbx_admin = False Then
@@ -680,12 +680,12 @@ Partial Public Class frm_softphone
 
         Dim new_numero As String = txt_editar_contato_numero.Text
         Dim new_nome As String = txt_editar_contato_nome.Text
-        Dim numero As String = lbl_editar_contato_nome_original.Text
-        Dim nome As String = lbl_editar_contato_numero_original.Text
+        Dim nome As String = lbl_editar_contato_nome_original.Text
+        Dim numero As String = lbl_editar_contato_numero_original.Text
 
 
         Try
-            dao.contatoDeletarContatoUnico(nome, numero)
+            dao.contatoDeletarContatoUnico(numero, nome)
 
         Catch ex As Exception
             writeExeption(ex)
@@ -706,8 +706,8 @@ Partial Public Class frm_softphone
 
         Dim new_numero As String = txt_editar_contato_numero.Text
         Dim new_nome As String = txt_editar_contato_nome.Text
-        Dim numero As String = lbl_editar_contato_nome_original.Text
-        Dim nome As String = lbl_editar_contato_numero_original.Text
+        Dim nome As String = lbl_editar_contato_nome_original.Text
+        Dim numero As String = lbl_editar_contato_numero_original.Text
 
         If new_numero.Trim = "" Then
             Return
@@ -718,7 +718,7 @@ Partial Public Class frm_softphone
         End If
 
         Try
-            dao.contatoInserirAtualisarFull(new_numero, new_nome, nome, numero)
+            dao.contatoInserirAtualisarFull(new_numero, new_nome, numero, nome)
 
         Catch ex As Exception
             writeExeption(ex)

@@ -193,8 +193,8 @@ Partial Public Class frm_softphone
         _CallSessions(freeSession).wn_set_sessionAudioCodec(audioCodecNames)
         _CallSessions(freeSession).wn_set_sessionVideoCodec(videoCodecNames)
 
-        Dim activeSessionVideoCodecNames As [String]
-        activeSessionVideoCodecNames = [String].Empty
+        Dim callerDisplayText As [String]
+        callerDisplayText = [String].Empty
 
         Dim bhas_active_call As Boolean = False
         Dim k As Integer = 0
@@ -229,10 +229,10 @@ Partial Public Class frm_softphone
             End Sub))
 
 
-        activeSessionVideoCodecNames = callerDisplayName
-        activeSessionVideoCodecNames += "<"
-        activeSessionVideoCodecNames += caller
-        activeSessionVideoCodecNames += ">"
+        callerDisplayText = callerDisplayName
+        callerDisplayText += "<"
+        callerDisplayText += caller
+        callerDisplayText += ">"
 
         Me.Invoke(New MethodInvoker(
             Sub()

@@ -348,11 +348,11 @@ Partial Public Class frm_softphone
         'Redimensiona o formulario conforme o no tamanho das imagns de b
         Me.Width = FRM_MAX_WIDTH
         Me.Height = FRM_MAX_HEIGH
-        Dim webSiteSize As System.Drawing.Size
-        webSiteSize.Width = FRM_MAX_WIDTH
-        webSiteSize.Height = FRM_MAX_HEIGH
-        Me.MaximumSize = webSiteSize
-        Me.MinimumSize = webSiteSize
+        Dim form_size As System.Drawing.Size
+        form_size.Width = FRM_MAX_WIDTH
+        form_size.Height = FRM_MAX_HEIGH
+        Me.MaximumSize = form_size
+        Me.MinimumSize = form_size
 
         'tamanho em regra justado com -1 para nao haver vazamento de tela
         'por algum motivo estou sempre vazando 2 pixers
@@ -492,14 +492,14 @@ Partial Public Class frm_softphone
     End Sub
 
     Function onDialogStateUpdated(callbackIndex As Integer, callbackObject As Integer, BLFMonitoredUri As String, BLFDialogState As String, BLFDialogId As String, BLFDialogDirection As String) As Integer Implements PortSIP.SIPCallbackEvents.onDialogStateUpdated
-        Dim string1 As String = "The user "
-        string1 += BLFMonitoredUri
-        string1 += " dialog state is updated: "
-        string1 += BLFDialogState
-        string1 += ", dialog id: "
-        string1 += BLFDialogId
-        string1 += ", direction: "
-        string1 += BLFDialogDirection
+        Dim message As String = "The user "
+        message += BLFMonitoredUri
+        message += " dialog state is updated: "
+        message += BLFDialogState
+        message += ", dialog id: "
+        message += BLFDialogId
+        message += ", direction: "
+        message += BLFDialogDirection
 
         Return 0
     End Function

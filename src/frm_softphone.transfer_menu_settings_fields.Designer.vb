@@ -38,7 +38,7 @@ Partial Class frm_softphone
     Friend WithEvents img_lib_speaker As PictureBox
     Friend WithEvents img_lib_headset As PictureBox
     Friend WithEvents pnl_config As Panel
-    Friend WithEvents pnl_config_avancado As Button
+    Friend WithEvents cmd_config_avancado As Button
     Friend WithEvents cmd_config_audio As Button
     Friend WithEvents cmd_ok As Button
     Friend WithEvents cbx_srtp As ComboBox

@@ -141,7 +141,7 @@ Public Class TrayAndSettingsTests
         Using pbx As New Pbx("--user", "1001:senha")
             Dim f = Registra(pbx)
             f.btConfig.PerformClick()
-            f.pnl_config_avancado.PerformClick()
+            f.cmd_config_avancado.PerformClick()
             Dim s = SOFTPHONE.My.MyProject.Forms.frm_settings
             Assert.True(s.Visible)
             Assert.True(s.chk_audiocodec_g729.Checked)
