@@ -41,8 +41,6 @@ Public Class frm_check_update
     End Sub
 
     Public Sub check_for_updates()
-        Dim bl As Boolean
-
         lbl_status.Text = "Verificando atualização, aguarde..."
         cmd_sair.Visible = False
 
@@ -52,10 +50,8 @@ Public Class frm_check_update
         ' Lets the form paint its status before the update check blocks this thread.
         Application.DoEvents()
 
-        bl = mdl_update.check_update()
-
         ' False from check_update means an update applies, and True means none.
-        If bl = False Then
+        If mdl_update.check_update() = False Then
             Hide()
             ' Syncs the checkbox with the saved setting before the offer is shown.
             My.Forms.frm_sf_update.chk_verificar_atualizacoes.Checked = My.Settings.verificar_atualizacoes

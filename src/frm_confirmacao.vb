@@ -41,8 +41,7 @@ Public Class frm_confirmacao
         Catch ex As Exception
 
         End Try
-        Dim result = frm_softphone.unregister_sofphone()
-        If (result = True) Then
+        If frm_softphone.unregister_sofphone() Then
             Console.WriteLine(" unregister concluido com sucesso ")
         End If
         ' Runs before End, which stops the process at once and skips form closing.

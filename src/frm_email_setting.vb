@@ -47,8 +47,7 @@ Public Class frm_email_setting
 
     Private Sub frm_email_setting_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' Together with the Resize handler, this fixes the form at its design size.
-        Dim formMinSizeMaxSize As New Size With {.Width = Me.Width, .Height = Me.Height}
-        Me.MaximumSize = formMinSizeMaxSize
+        Me.MaximumSize = New Size With {.Width = Me.Width, .Height = Me.Height}
 
 
         'resize das textbox

@@ -21,9 +21,7 @@ Public Class frm_load_screen
 
         If count_timer_load = 2 Then
             If minimal_settings() Then
-                Dim upd As Boolean = sf_check_update()
-
-                If Not upd Then
+                If Not sf_check_update() Then
                     Me.Hide()
 
                     frm_sf_update.chk_verificar_atualizacoes.Checked = My.Settings.verificar_atualizacoes

@@ -33,7 +33,7 @@ Partial Public Class frm_softphone
 
         APP_MUTE_MIC = mute
         For linha As Integer = LINE_BASE To MAX_LINES
-            Dim this_session_state As String = CStr(_CallSessions(linha).wn_get_session_state())
+            Dim this_session_state As String = _CallSessions(linha).wn_get_session_state()
             ' Only lines that are ringing, up or on hold get the new scaling. Lines with no
             ' session are left alone, and a new outgoing call sets 100 itself.
             If this_session_state = "INCOMMING" Or
@@ -320,9 +320,8 @@ Partial Public Class frm_softphone
                 ' Once the last active channel ends, the microphone is unmuted so the next call
                 ' does not start muted.
                 If APP_MUTE_MIC Then
-                    Dim linhas_abertas = count_active_channels()
-                    If linhas_abertas < 1 Then
-                        softphone_mute(0, 0)
+                    If count_active_channels() < 1 Then
+                        softphone_mute(False, False)
                     End If
                 End If
             End If
@@ -378,7 +377,7 @@ Partial Public Class frm_softphone
 
         ' Selecting a line that is already SELECTED clears it. Selecting an IDLE line marks it
         ' SELECTED.
-        Select Case CStr(_CallSessions(_CurrentlyLine).wn_get_session_state())
+        Select Case _CallSessions(_CurrentlyLine).wn_get_session_state()
             Case "INCOMMING"
                 softphone_atender(False)
             Case "SELECTED"
@@ -646,7 +645,7 @@ Partial Public Class frm_softphone
         Dim comprimento As Integer
         comprimento = lbl_display.Text.Length
 
-        If CStr(_CallSessions(_CurrentlyLine).wn_get_session_state()) = "SELECTED" Then
+        If _CallSessions(_CurrentlyLine).wn_get_session_state() = "SELECTED" Then
             Dim now_call As Date = Date.Now
             ' A line left in SELECTED for more than 30 seconds since last_change_idle_time is
             ' cleared. softphone_idle_time_update only restarts that clock while the current line
@@ -808,7 +807,7 @@ Partial Public Class frm_softphone
         For linha As Integer = LINE_BASE To MAX_LINES
             Dim em_uso() As String = _CallSessions(linha).wn_get_session()
             Dim _this_session_state As String
-            _this_session_state = CStr(_CallSessions(linha).wn_get_session_state())
+            _this_session_state = _CallSessions(linha).wn_get_session_state()
 
             Select Case _this_session_state
                 Case "IDLE"
@@ -916,8 +915,7 @@ Partial Public Class frm_softphone
                     _call_display = clean_caller_id(session(3), session(2))
                 Else
 
-                    Dim call_display As String = clean_caller_id(session(1), session(2))
-                    _call_display = call_display
+                    _call_display = clean_caller_id(session(1), session(2))
                     If session(2).Trim <> "" Then
                         _call_display = clean_caller_id(session(2), "")
                     End If

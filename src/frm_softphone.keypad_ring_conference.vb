@@ -36,12 +36,10 @@ Partial Public Class frm_softphone
                 If session(5) = "outgoing" Then
                     lbl_display.Text = session(3)
                 Else
-                    Dim calerid As String = clean_caller_id(session(1), session(2))
-                    lbl_display.Text = calerid
+                    lbl_display.Text = clean_caller_id(session(1), session(2))
                     ' When a name fills the display, the bare number goes to the secondary label.
                     If session(2).Trim() <> "" Then
-                        Dim caller_number As String = clean_caller_id(session(1), "")
-                        lbl_atender_nome.Text = caller_number
+                        lbl_atender_nome.Text = clean_caller_id(session(1), "")
                     End If
                 End If
 
@@ -165,9 +163,7 @@ Partial Public Class frm_softphone
 
     Friend Sub display_frm_popup(src As String, callerId As String, line As Integer, sessionId As Integer)
 
-        Dim str As String = src
-
-        str = clean_caller_id(str, "")
+        Dim str As String = clean_caller_id(src, "")
         Dim saved_str As String = pega_nome_agenda(str)
 
         ' A lookup result that differs from the cleaned number is taken as a saved name and
@@ -336,10 +332,8 @@ Partial Public Class frm_softphone
 
     Sub start_ring_phone()
 
-        Dim active_channels As Integer = count_active_channels()
-
         ' While another channel is active, a looping beep is played instead of the ring tone.
-        If active_channels > 0 Then
+        If count_active_channels() > 0 Then
             Dim wavePath As String = AppDomain.CurrentDomain.BaseDirectory + "Beep.wav"
             My.Computer.Audio.Play(wavePath, AudioPlayMode.BackgroundLoop)
         Else

@@ -50,8 +50,7 @@ Partial Public Class frm_softphone
         ' The microphone is unmuted only when no channel is left active, so ending one line does
         ' not unmute while the other is still in a call.
         If APP_MUTE_MIC Then
-            Dim count_channels As Integer = count_active_channels()
-            If count_channels < 1 Then
+            If count_active_channels() < 1 Then
                 Me.Invoke(New MethodInvoker(
                     Sub()
                         Call softphone_mute(False, False)
@@ -845,9 +844,7 @@ Partial Public Class frm_softphone
         clean_display = False
         lbl_display.Text = ""
         lbl_message.Text = ""
-        Dim str As String = ""
-        str &= "Ramal " & clean_caller_id(My.Settings.sip_username, "")
-        lbl_message.Text = str
+        lbl_message.Text = "Ramal " & clean_caller_id(My.Settings.sip_username, "")
         ' Only the current line goes back to IDLE. It stops being SELECTED and is again open to
         ' incoming calls.
         _CallSessions(_CurrentlyLine).wn_set_session_state("IDLE")

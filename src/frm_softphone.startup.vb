@@ -15,8 +15,7 @@ Partial Public Class frm_softphone
     Public Sub startup_softphone()
         Application.DoEvents()
         Threading.Thread.Sleep(500)
-        Dim voice_database_check As Boolean = check_init_settings()
-        If Not voice_database_check Then
+        If Not check_init_settings() Then
             mostrar_abas("configuracoes")
             Return
         End If
@@ -98,8 +97,7 @@ Partial Public Class frm_softphone
         Dim pcsc As String = ""
         random = Nothing
         If My.Settings.app_uuid = "" Then
-            Dim auxuuid As String = System.Guid.NewGuid.ToString
-            My.Settings.app_uuid = auxuuid
+            My.Settings.app_uuid = System.Guid.NewGuid.ToString
             My.Settings.Save()
         End If
         Dim config_app_uuid As String = My.Settings.app_uuid
@@ -186,7 +184,7 @@ Partial Public Class frm_softphone
                 Return
             End If
         End If
-        Dim call_state As String = CStr(_CallSessions(_CurrentlyLine).wn_get_session_state())
+        Dim call_state As String = _CallSessions(_CurrentlyLine).wn_get_session_state()
         If e.KeyChar = ChrW(8) Then
             Select Case call_state
                 Case "IDLE"
@@ -392,8 +390,7 @@ Partial Public Class frm_softphone
             _CallSessions(i) = New PortSIP.Session
             _CallSessions(i).reset()
 
-            Dim str As String = "Linha " & i
-            Me.ComboBoxLines.Items.Add(str)
+            Me.ComboBoxLines.Items.Add("Linha " & i)
             System.Console.WriteLine("Add Linha --> " & i.ToString)
         Next
 

@@ -488,10 +488,8 @@ Partial Public Class frm_softphone
             ' Ring devices use NAudio's WaveOut numbering and have no default entry, so their
             ' indexes need not match the SDK speaker indexes. Any failure is logged and can leave
             ' the ring list partly filled.
-            For i As Integer = 0 To (Naudio.Wave.WaveOut.DeviceCount - 1)
-                Dim _device As Object = Naudio.Wave.WaveOut.GetCapabilities(i)
-
-                    list_ring_device.Add(_device.ProductName)
+            For i As Integer = 0 To (NAudio.Wave.WaveOut.DeviceCount - 1)
+                list_ring_device.Add(NAudio.Wave.WaveOut.GetCapabilities(i).ProductName)
             Next i
         Catch dex As Exception
             writeExeption(dex)

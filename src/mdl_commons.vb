@@ -155,8 +155,7 @@ Module mdl_commons
 
             Console.WriteLine(label_log)
 
-            Dim log_sip_log As Integer = frm_sip_log.lst_sip_log.Items.Count
-            If log_sip_log >= 1000 Then
+            If frm_sip_log.lst_sip_log.Items.Count >= 1000 Then
                 frm_sip_log.lst_sip_log.Items.RemoveAt(0)
             End If
             frm_sip_log.lst_sip_log.Items.Add(label_log)
@@ -188,8 +187,7 @@ Module mdl_commons
             label_log = "[" & datalocal & "] " & label_log
 
 
-            Dim log_sip_log As Integer = frm_sip_log.lst_sip_log.Items.Count
-            If log_sip_log >= 1000 Then
+            If frm_sip_log.lst_sip_log.Items.Count >= 1000 Then
                 frm_sip_log.lst_sip_log.Items.RemoveAt(0)
             End If
             frm_sip_log.lst_sip_log.Items.Add(label_log)
@@ -987,8 +985,7 @@ Module mdl_commons
                 If cnum(5) = "outgoing" Then
                     cnum_formatado = cnum(3)
                 Else
-                    Dim _cnum_formatado As String = frm_softphone.clean_caller_id(cnum(1), cnum(2))
-                    cnum_formatado = _cnum_formatado
+                    cnum_formatado = frm_softphone.clean_caller_id(cnum(1), cnum(2))
                     If cnum(2).Trim <> "" Then
                         Dim _cnum_formatado2 As String = frm_softphone.clean_caller_id(cnum(1), "")
                         If _cnum_formatado2 <> cnum_formatado Then

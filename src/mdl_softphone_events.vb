@@ -61,8 +61,7 @@ Module mdl_softphone_events
 
     End Sub
     Public Sub incoming_missed()
-        Dim debug As String = "incoming missed"
-        add_sip_log(debug, 3)
+        add_sip_log("incoming missed", 3)
         open_cti_url("perder")
     End Sub
     ''' <summary>

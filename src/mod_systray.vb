@@ -104,9 +104,7 @@ Module mod_systray
 
         ' Only on-top gets its initial image from saved state. Do-not-disturb and forwarding
         ' always start with the off image, whatever APP_DND or APP_CFW hold.
-        Dim status As Boolean = My.Settings.app_aways_on_top
-
-        If status Then
+        If My.Settings.app_aways_on_top Then
             mnuontop.Image = frm_softphone.img_lib_menu_item_on.Image
         Else
             mnuontop.Image = frm_softphone.img_lib_menu_item_off.Image

@@ -44,9 +44,7 @@ Public Class ucCallHistory
     ''' </summary>
     Private Sub img_call_Click(sender As Object, e As EventArgs) Handles img_call.Click
         Try
-            Dim telefone As String = contactNumber
-
-            frm_softphone.softphone_chamar_contato(telefone)
+            frm_softphone.softphone_chamar_contato(contactNumber)
 
         Catch ex As Exception
             writeExeption(ex)
