@@ -297,7 +297,7 @@ Partial Public Class frm_softphone
         mostrar_abas("configuracoes")
     End Sub
 
-    Private Sub pnl_config_avancado_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_config_avancado.Click
+    Private Sub cmd_config_avancado_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmd_config_avancado.Click
         ' Advanced settings open directly unless the admin flag is set, in which case the
         ' authentication form opens first.
         If My.Settings.require_cbx_admin = False Then
